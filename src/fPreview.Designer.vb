@@ -1,0 +1,1207 @@
+<Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
+Partial Class fPreview
+    Inherits System.Windows.Forms.Form
+
+    'Form overrides dispose to clean up the component list.
+    <System.Diagnostics.DebuggerNonUserCode()> _
+    Protected Overrides Sub Dispose(ByVal disposing As Boolean)
+        Try
+            If disposing AndAlso components IsNot Nothing Then
+                components.Dispose()
+            End If
+        Finally
+            MyBase.Dispose(disposing)
+        End Try
+    End Sub
+
+    'Required by the Windows Form Designer
+    Private components As System.ComponentModel.IContainer
+
+    'NOTE: The following procedure is required by the Windows Form Designer
+    'It can be modified using the Windows Form Designer.  
+    'Do not modify it using the code editor.
+    <System.Diagnostics.DebuggerStepThrough()> _
+    Private Sub InitializeComponent()
+        Me.components = New System.ComponentModel.Container
+        Dim resources As System.ComponentModel.ComponentResourceManager = New System.ComponentModel.ComponentResourceManager(GetType(fPreview))
+        Me.var = New System.Windows.Forms.VScrollBar
+        Me.questionPreview = New System.Windows.Forms.RichTextBox
+        Me.unique = New System.Windows.Forms.CheckBox
+        Me.Label5 = New System.Windows.Forms.Label
+        Me.problemsPerPage = New System.Windows.Forms.NumericUpDown
+        Me.ToolTip1 = New System.Windows.Forms.ToolTip(Me.components)
+        Me.totalPagez = New System.Windows.Forms.TextBox
+        Me.noSolution = New System.Windows.Forms.CheckBox
+        Me.infinity = New System.Windows.Forms.CheckBox
+        Me.level2 = New System.Windows.Forms.CheckBox
+        Me.level3 = New System.Windows.Forms.CheckBox
+        Me.level1 = New System.Windows.Forms.CheckBox
+        Me.answerTypes = New System.Windows.Forms.CheckBox
+        Me.largePreview = New System.Windows.Forms.Button
+        Me.questionTypes = New System.Windows.Forms.Panel
+        Me.oneStep = New System.Windows.Forms.CheckBox
+        Me.twoStep = New System.Windows.Forms.CheckBox
+        Me.Label3 = New System.Windows.Forms.Label
+        Me.PrintDialog1 = New System.Windows.Forms.PrintDialog
+        Me.uniqueCount = New System.Windows.Forms.NumericUpDown
+        Me.noSolutionCount = New System.Windows.Forms.NumericUpDown
+        Me.infinityCount = New System.Windows.Forms.NumericUpDown
+        Me.positiveAnswers = New System.Windows.Forms.CheckBox
+        Me.Label2 = New System.Windows.Forms.Label
+        Me.Label1 = New System.Windows.Forms.Label
+        Me.quesType4 = New System.Windows.Forms.NumericUpDown
+        Me.Label7 = New System.Windows.Forms.Label
+        Me.quesType3 = New System.Windows.Forms.NumericUpDown
+        Me.total = New System.Windows.Forms.TextBox
+        Me.wholeNumbers = New System.Windows.Forms.CheckBox
+        Me.wholeNumbersCount = New System.Windows.Forms.NumericUpDown
+        Me.fractions = New System.Windows.Forms.CheckBox
+        Me.fractionCount = New System.Windows.Forms.NumericUpDown
+        Me.quesType5 = New System.Windows.Forms.NumericUpDown
+        Me.quesType1 = New System.Windows.Forms.NumericUpDown
+        Me.quesType2 = New System.Windows.Forms.NumericUpDown
+        Me.xAnswerLabel = New System.Windows.Forms.Label
+        Me.Label4 = New System.Windows.Forms.Label
+        Me.variable = New System.Windows.Forms.TextBox
+        Me.toggleQuestions = New System.Windows.Forms.CheckBox
+        Me.toggleAnswers = New System.Windows.Forms.CheckBox
+        Me.openEnded = New System.Windows.Forms.RadioButton
+        Me.multChoice = New System.Windows.Forms.RadioButton
+        Me.ProgressBar1 = New System.Windows.Forms.ProgressBar
+        Me.warnings = New System.Windows.Forms.Label
+        Me.separator = New System.Windows.Forms.CheckBox
+        Me.Label6 = New System.Windows.Forms.Label
+        Me.pageNum = New System.Windows.Forms.NumericUpDown
+        Me.answerPreview = New System.Windows.Forms.RichTextBox
+        Me.verticalNumbering = New System.Windows.Forms.CheckBox
+        Me.hints = New System.Windows.Forms.CheckBox
+        Me.parenthesis = New System.Windows.Forms.CheckBox
+        Me.maxCoeff = New System.Windows.Forms.NumericUpDown
+        Me.maxConstant = New System.Windows.Forms.NumericUpDown
+        Me.maxAnswer = New System.Windows.Forms.NumericUpDown
+        Me.randomVar = New System.Windows.Forms.CheckBox
+        Me.Panel1 = New System.Windows.Forms.Panel
+        Me.solutionTypes = New System.Windows.Forms.Panel
+        Me.Panel2 = New System.Windows.Forms.Panel
+        Me.Panel3 = New System.Windows.Forms.Panel
+        Me.Panel4 = New System.Windows.Forms.Panel
+        Me.Panel5 = New System.Windows.Forms.Panel
+        Me.Panel6 = New System.Windows.Forms.Panel
+        Me.userViewQuestions = New System.Windows.Forms.RichTextBox
+        Me.userViewAnswers = New System.Windows.Forms.RichTextBox
+        Me.panelPreview = New System.Windows.Forms.Panel
+        Me.printFile = New System.Windows.Forms.ToolStripButton
+        Me.saveAllButton = New System.Windows.Forms.ToolStripButton
+        Me.saveOneOnly = New System.Windows.Forms.ToolStripButton
+        Me.preview = New System.Windows.Forms.ToolStripButton
+        Me.generateForms = New System.Windows.Forms.ToolStripButton
+        Me.createHeader = New System.Windows.Forms.ToolStripButton
+        Me.numForms = New System.Windows.Forms.ToolStripComboBox
+        Me.clear = New System.Windows.Forms.ToolStripButton
+        Me.ToolStripSeparator1 = New System.Windows.Forms.ToolStripSeparator
+        Me.ToolStripLabel1 = New System.Windows.Forms.ToolStripLabel
+        Me.ToolStrip1 = New System.Windows.Forms.ToolStrip
+        CType(Me.problemsPerPage, System.ComponentModel.ISupportInitialize).BeginInit()
+        Me.questionTypes.SuspendLayout()
+        CType(Me.uniqueCount, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.noSolutionCount, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.infinityCount, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.quesType4, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.quesType3, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.wholeNumbersCount, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.fractionCount, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.quesType5, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.quesType1, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.quesType2, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.pageNum, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.maxCoeff, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.maxConstant, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.maxAnswer, System.ComponentModel.ISupportInitialize).BeginInit()
+        Me.Panel1.SuspendLayout()
+        Me.solutionTypes.SuspendLayout()
+        Me.Panel2.SuspendLayout()
+        Me.Panel3.SuspendLayout()
+        Me.Panel4.SuspendLayout()
+        Me.Panel5.SuspendLayout()
+        Me.Panel6.SuspendLayout()
+        Me.panelPreview.SuspendLayout()
+        Me.ToolStrip1.SuspendLayout()
+        Me.SuspendLayout()
+        '
+        'var
+        '
+        Me.var.LargeChange = 1
+        Me.var.Location = New System.Drawing.Point(60, 23)
+        Me.var.Maximum = 24
+        Me.var.Minimum = 1
+        Me.var.Name = "var"
+        Me.var.Size = New System.Drawing.Size(16, 22)
+        Me.var.TabIndex = 219
+        Me.var.Value = 3
+        '
+        'questionPreview
+        '
+        Me.questionPreview.BackColor = System.Drawing.Color.White
+        Me.questionPreview.Font = New System.Drawing.Font("Courier New", 12.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.questionPreview.Location = New System.Drawing.Point(622, 153)
+        Me.questionPreview.Name = "questionPreview"
+        Me.questionPreview.ReadOnly = True
+        Me.questionPreview.ScrollBars = System.Windows.Forms.RichTextBoxScrollBars.ForcedVertical
+        Me.questionPreview.Size = New System.Drawing.Size(775, 220)
+        Me.questionPreview.TabIndex = 176
+        Me.questionPreview.Text = ""
+        Me.questionPreview.Visible = False
+        '
+        'unique
+        '
+        Me.unique.AutoSize = True
+        Me.unique.BackColor = System.Drawing.Color.Transparent
+        Me.unique.BackgroundImageLayout = System.Windows.Forms.ImageLayout.Stretch
+        Me.unique.Enabled = False
+        Me.unique.Location = New System.Drawing.Point(10, 13)
+        Me.unique.Name = "unique"
+        Me.unique.Size = New System.Drawing.Size(87, 17)
+        Me.unique.TabIndex = 10
+        Me.unique.Text = "One Solution"
+        Me.ToolTip1.SetToolTip(Me.unique, "Number of questions that" & Global.Microsoft.VisualBasic.ChrW(13) & Global.Microsoft.VisualBasic.ChrW(10) & "will have a unique solutio" & _
+                "n.")
+        Me.unique.UseVisualStyleBackColor = False
+        '
+        'Label5
+        '
+        Me.Label5.AutoSize = True
+        Me.Label5.BackColor = System.Drawing.Color.Transparent
+        Me.Label5.Location = New System.Drawing.Point(14, 15)
+        Me.Label5.Name = "Label5"
+        Me.Label5.Size = New System.Drawing.Size(145, 26)
+        Me.Label5.TabIndex = 215
+        Me.Label5.Text = "Choose the maximum number" & Global.Microsoft.VisualBasic.ChrW(13) & Global.Microsoft.VisualBasic.ChrW(10) & "of problems per page"
+        '
+        'problemsPerPage
+        '
+        Me.problemsPerPage.Font = New System.Drawing.Font("Microsoft Sans Serif", 9.75!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.problemsPerPage.Location = New System.Drawing.Point(533, 233)
+        Me.problemsPerPage.Maximum = New Decimal(New Integer() {50, 0, 0, 0})
+        Me.problemsPerPage.Minimum = New Decimal(New Integer() {6, 0, 0, 0})
+        Me.problemsPerPage.Name = "problemsPerPage"
+        Me.problemsPerPage.Size = New System.Drawing.Size(47, 22)
+        Me.problemsPerPage.TabIndex = 214
+        Me.problemsPerPage.TextAlign = System.Windows.Forms.HorizontalAlignment.Center
+        Me.problemsPerPage.Value = New Decimal(New Integer() {6, 0, 0, 0})
+        '
+        'ToolTip1
+        '
+        Me.ToolTip1.IsBalloon = True
+        '
+        'totalPagez
+        '
+        Me.totalPagez.BackColor = System.Drawing.Color.White
+        Me.totalPagez.Enabled = False
+        Me.totalPagez.Font = New System.Drawing.Font("Microsoft Sans Serif", 9.75!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.totalPagez.Location = New System.Drawing.Point(351, 127)
+        Me.totalPagez.Name = "totalPagez"
+        Me.totalPagez.ReadOnly = True
+        Me.totalPagez.Size = New System.Drawing.Size(39, 22)
+        Me.totalPagez.TabIndex = 211
+        Me.totalPagez.Text = "1"
+        Me.totalPagez.TextAlign = System.Windows.Forms.HorizontalAlignment.Center
+        Me.ToolTip1.SetToolTip(Me.totalPagez, "Is updated when the" & Global.Microsoft.VisualBasic.ChrW(13) & Global.Microsoft.VisualBasic.ChrW(10) & "worksheet is generated." & Global.Microsoft.VisualBasic.ChrW(13) & Global.Microsoft.VisualBasic.ChrW(10))
+        '
+        'noSolution
+        '
+        Me.noSolution.AutoSize = True
+        Me.noSolution.BackColor = System.Drawing.Color.Transparent
+        Me.noSolution.BackgroundImageLayout = System.Windows.Forms.ImageLayout.Stretch
+        Me.noSolution.Enabled = False
+        Me.noSolution.Location = New System.Drawing.Point(10, 37)
+        Me.noSolution.Name = "noSolution"
+        Me.noSolution.Size = New System.Drawing.Size(81, 17)
+        Me.noSolution.TabIndex = 13
+        Me.noSolution.Text = "No Solution"
+        Me.ToolTip1.SetToolTip(Me.noSolution, "Number of questions that" & Global.Microsoft.VisualBasic.ChrW(13) & Global.Microsoft.VisualBasic.ChrW(10) & "will have no solution.")
+        Me.noSolution.UseVisualStyleBackColor = False
+        '
+        'infinity
+        '
+        Me.infinity.AutoSize = True
+        Me.infinity.BackColor = System.Drawing.Color.Transparent
+        Me.infinity.BackgroundImageLayout = System.Windows.Forms.ImageLayout.Stretch
+        Me.infinity.Enabled = False
+        Me.infinity.Location = New System.Drawing.Point(10, 60)
+        Me.infinity.Name = "infinity"
+        Me.infinity.Size = New System.Drawing.Size(56, 17)
+        Me.infinity.TabIndex = 15
+        Me.infinity.Text = "Infinity"
+        Me.ToolTip1.SetToolTip(Me.infinity, "Number of equations that wil" & Global.Microsoft.VisualBasic.ChrW(13) & Global.Microsoft.VisualBasic.ChrW(10) & "have infinitely many solutions." & _
+                "")
+        Me.infinity.UseVisualStyleBackColor = False
+        '
+        'level2
+        '
+        Me.level2.AutoSize = True
+        Me.level2.BackColor = System.Drawing.Color.Transparent
+        Me.level2.BackgroundImageLayout = System.Windows.Forms.ImageLayout.Stretch
+        Me.level2.ForeColor = System.Drawing.Color.Black
+        Me.level2.Location = New System.Drawing.Point(8, 83)
+        Me.level2.Name = "level2"
+        Me.level2.Size = New System.Drawing.Size(61, 17)
+        Me.level2.TabIndex = 6
+        Me.level2.Text = "Level 2"
+        Me.ToolTip1.SetToolTip(Me.level2, "One variable on each" & Global.Microsoft.VisualBasic.ChrW(13) & Global.Microsoft.VisualBasic.ChrW(10) & "side of the equation.")
+        Me.level2.UseVisualStyleBackColor = False
+        '
+        'level3
+        '
+        Me.level3.AutoSize = True
+        Me.level3.BackColor = System.Drawing.Color.Transparent
+        Me.level3.BackgroundImageLayout = System.Windows.Forms.ImageLayout.Stretch
+        Me.level3.ForeColor = System.Drawing.Color.Black
+        Me.level3.Location = New System.Drawing.Point(8, 106)
+        Me.level3.Name = "level3"
+        Me.level3.Size = New System.Drawing.Size(61, 17)
+        Me.level3.TabIndex = 8
+        Me.level3.Text = "Level 3"
+        Me.ToolTip1.SetToolTip(Me.level3, "Multiple constants and variables" & Global.Microsoft.VisualBasic.ChrW(13) & Global.Microsoft.VisualBasic.ChrW(10) & "on both sides.")
+        Me.level3.UseVisualStyleBackColor = False
+        '
+        'level1
+        '
+        Me.level1.AutoSize = True
+        Me.level1.BackColor = System.Drawing.Color.Transparent
+        Me.level1.BackgroundImageLayout = System.Windows.Forms.ImageLayout.Stretch
+        Me.level1.ForeColor = System.Drawing.Color.Black
+        Me.level1.Location = New System.Drawing.Point(8, 60)
+        Me.level1.Name = "level1"
+        Me.level1.Size = New System.Drawing.Size(61, 17)
+        Me.level1.TabIndex = 4
+        Me.level1.Text = "Level 1"
+        Me.ToolTip1.SetToolTip(Me.level1, "Constants and variables on the" & Global.Microsoft.VisualBasic.ChrW(13) & Global.Microsoft.VisualBasic.ChrW(10) & "left.  One constant on the right." & _
+                "")
+        Me.level1.UseVisualStyleBackColor = False
+        '
+        'answerTypes
+        '
+        Me.answerTypes.AutoSize = True
+        Me.answerTypes.BackColor = System.Drawing.Color.Transparent
+        Me.answerTypes.BackgroundImageLayout = System.Windows.Forms.ImageLayout.Stretch
+        Me.answerTypes.Enabled = False
+        Me.answerTypes.Location = New System.Drawing.Point(9, 6)
+        Me.answerTypes.Name = "answerTypes"
+        Me.answerTypes.Size = New System.Drawing.Size(179, 43)
+        Me.answerTypes.TabIndex = 202
+        Me.answerTypes.Text = "Include 'No solution' and 'Infinity'" & Global.Microsoft.VisualBasic.ChrW(13) & Global.Microsoft.VisualBasic.ChrW(10) & "as answer types for 'Level 3'" & _
+            Global.Microsoft.VisualBasic.ChrW(13) & Global.Microsoft.VisualBasic.ChrW(10) & "multiple choice only."
+        Me.ToolTip1.SetToolTip(Me.answerTypes, "Will include 'No Solution' and" & Global.Microsoft.VisualBasic.ChrW(13) & Global.Microsoft.VisualBasic.ChrW(10) & "'All Real Numbers' as answer ch" & _
+                "oices" & Global.Microsoft.VisualBasic.ChrW(13) & Global.Microsoft.VisualBasic.ChrW(10) & "for problems with one solutions.")
+        Me.answerTypes.UseVisualStyleBackColor = False
+        '
+        'largePreview
+        '
+        Me.largePreview.FlatStyle = System.Windows.Forms.FlatStyle.Popup
+        Me.largePreview.Location = New System.Drawing.Point(715, 115)
+        Me.largePreview.Name = "largePreview"
+        Me.largePreview.Size = New System.Drawing.Size(52, 32)
+        Me.largePreview.TabIndex = 231
+        Me.largePreview.Text = "LP"
+        Me.ToolTip1.SetToolTip(Me.largePreview, "Click for a larger" & Global.Microsoft.VisualBasic.ChrW(13) & Global.Microsoft.VisualBasic.ChrW(10) & "preview window" & Global.Microsoft.VisualBasic.ChrW(13) & Global.Microsoft.VisualBasic.ChrW(10) & _
+                "to open.")
+        Me.largePreview.UseVisualStyleBackColor = True
+        Me.largePreview.Visible = False
+        '
+        'questionTypes
+        '
+        Me.questionTypes.BackColor = System.Drawing.Color.Transparent
+        Me.questionTypes.BackgroundImage = My.Resources.Resources.panelBackGround
+        Me.questionTypes.BackgroundImageLayout = System.Windows.Forms.ImageLayout.Stretch
+        Me.questionTypes.Controls.Add(Me.level3)
+        Me.questionTypes.Controls.Add(Me.level1)
+        Me.questionTypes.Controls.Add(Me.level2)
+        Me.questionTypes.Controls.Add(Me.oneStep)
+        Me.questionTypes.Controls.Add(Me.twoStep)
+        Me.questionTypes.Location = New System.Drawing.Point(98, 8)
+        Me.questionTypes.Name = "questionTypes"
+        Me.questionTypes.Size = New System.Drawing.Size(141, 139)
+        Me.questionTypes.TabIndex = 221
+        Me.ToolTip1.SetToolTip(Me.questionTypes, "Questions will generate in" & Global.Microsoft.VisualBasic.ChrW(13) & Global.Microsoft.VisualBasic.ChrW(10) & "the order shown.  Check" & Global.Microsoft.VisualBasic.ChrW(13) & Global.Microsoft.VisualBasic.ChrW(10) & _
+                """Shuffle questions"" to randomly" & Global.Microsoft.VisualBasic.ChrW(13) & Global.Microsoft.VisualBasic.ChrW(10) & "change the order.")
+        '
+        'oneStep
+        '
+        Me.oneStep.AutoSize = True
+        Me.oneStep.BackColor = System.Drawing.Color.Transparent
+        Me.oneStep.BackgroundImageLayout = System.Windows.Forms.ImageLayout.Stretch
+        Me.oneStep.ForeColor = System.Drawing.Color.Black
+        Me.oneStep.Location = New System.Drawing.Point(8, 14)
+        Me.oneStep.Name = "oneStep"
+        Me.oneStep.Size = New System.Drawing.Size(67, 17)
+        Me.oneStep.TabIndex = 0
+        Me.oneStep.Text = "x + a = b"
+        Me.oneStep.UseVisualStyleBackColor = False
+        '
+        'twoStep
+        '
+        Me.twoStep.AutoSize = True
+        Me.twoStep.BackColor = System.Drawing.Color.Transparent
+        Me.twoStep.BackgroundImageLayout = System.Windows.Forms.ImageLayout.Stretch
+        Me.twoStep.ForeColor = System.Drawing.Color.Black
+        Me.twoStep.Location = New System.Drawing.Point(8, 37)
+        Me.twoStep.Name = "twoStep"
+        Me.twoStep.Size = New System.Drawing.Size(73, 17)
+        Me.twoStep.TabIndex = 2
+        Me.twoStep.Text = "ax + b = c"
+        Me.twoStep.UseVisualStyleBackColor = False
+        '
+        'Label3
+        '
+        Me.Label3.AutoSize = True
+        Me.Label3.BackColor = System.Drawing.Color.Transparent
+        Me.Label3.Location = New System.Drawing.Point(7, 33)
+        Me.Label3.Name = "Label3"
+        Me.Label3.Size = New System.Drawing.Size(63, 13)
+        Me.Label3.TabIndex = 212
+        Me.Label3.Text = "Total pages"
+        '
+        'PrintDialog1
+        '
+        Me.PrintDialog1.UseEXDialog = True
+        '
+        'uniqueCount
+        '
+        Me.uniqueCount.Enabled = False
+        Me.uniqueCount.Font = New System.Drawing.Font("Microsoft Sans Serif", 9.75!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.uniqueCount.Location = New System.Drawing.Point(351, 19)
+        Me.uniqueCount.Maximum = New Decimal(New Integer() {25, 0, 0, 0})
+        Me.uniqueCount.Name = "uniqueCount"
+        Me.uniqueCount.ReadOnly = True
+        Me.uniqueCount.Size = New System.Drawing.Size(47, 22)
+        Me.uniqueCount.TabIndex = 177
+        Me.uniqueCount.TextAlign = System.Windows.Forms.HorizontalAlignment.Center
+        '
+        'noSolutionCount
+        '
+        Me.noSolutionCount.Enabled = False
+        Me.noSolutionCount.Font = New System.Drawing.Font("Microsoft Sans Serif", 9.75!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.noSolutionCount.Location = New System.Drawing.Point(351, 42)
+        Me.noSolutionCount.Maximum = New Decimal(New Integer() {25, 0, 0, 0})
+        Me.noSolutionCount.Name = "noSolutionCount"
+        Me.noSolutionCount.ReadOnly = True
+        Me.noSolutionCount.Size = New System.Drawing.Size(47, 22)
+        Me.noSolutionCount.TabIndex = 178
+        Me.noSolutionCount.TextAlign = System.Windows.Forms.HorizontalAlignment.Center
+        '
+        'infinityCount
+        '
+        Me.infinityCount.Enabled = False
+        Me.infinityCount.Font = New System.Drawing.Font("Microsoft Sans Serif", 9.75!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.infinityCount.Location = New System.Drawing.Point(351, 65)
+        Me.infinityCount.Maximum = New Decimal(New Integer() {25, 0, 0, 0})
+        Me.infinityCount.Name = "infinityCount"
+        Me.infinityCount.ReadOnly = True
+        Me.infinityCount.Size = New System.Drawing.Size(47, 22)
+        Me.infinityCount.TabIndex = 179
+        Me.infinityCount.TextAlign = System.Windows.Forms.HorizontalAlignment.Center
+        '
+        'positiveAnswers
+        '
+        Me.positiveAnswers.AutoSize = True
+        Me.positiveAnswers.BackColor = System.Drawing.Color.Transparent
+        Me.positiveAnswers.BackgroundImageLayout = System.Windows.Forms.ImageLayout.Stretch
+        Me.positiveAnswers.Location = New System.Drawing.Point(8, 135)
+        Me.positiveAnswers.Name = "positiveAnswers"
+        Me.positiveAnswers.Size = New System.Drawing.Size(127, 17)
+        Me.positiveAnswers.TabIndex = 207
+        Me.positiveAnswers.Text = "Positive answers only"
+        Me.positiveAnswers.UseVisualStyleBackColor = False
+        '
+        'Label2
+        '
+        Me.Label2.AutoSize = True
+        Me.Label2.BackColor = System.Drawing.Color.Transparent
+        Me.Label2.Location = New System.Drawing.Point(14, 111)
+        Me.Label2.Name = "Label2"
+        Me.Label2.Size = New System.Drawing.Size(173, 26)
+        Me.Label2.TabIndex = 206
+        Me.Label2.Text = "Choose a  maximum absolute value" & Global.Microsoft.VisualBasic.ChrW(13) & Global.Microsoft.VisualBasic.ChrW(10) & "coefficient for the equation(s)."
+        '
+        'Label1
+        '
+        Me.Label1.AutoSize = True
+        Me.Label1.BackColor = System.Drawing.Color.Transparent
+        Me.Label1.Location = New System.Drawing.Point(14, 79)
+        Me.Label1.Name = "Label1"
+        Me.Label1.Size = New System.Drawing.Size(173, 26)
+        Me.Label1.TabIndex = 205
+        Me.Label1.Text = "Choose a  maximum absolute value" & Global.Microsoft.VisualBasic.ChrW(13) & Global.Microsoft.VisualBasic.ChrW(10) & "constant for the equation(s)."
+        '
+        'quesType4
+        '
+        Me.quesType4.Enabled = False
+        Me.quesType4.Font = New System.Drawing.Font("Microsoft Sans Serif", 9.75!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.quesType4.Location = New System.Drawing.Point(187, 88)
+        Me.quesType4.Maximum = New Decimal(New Integer() {25, 0, 0, 0})
+        Me.quesType4.Name = "quesType4"
+        Me.quesType4.Size = New System.Drawing.Size(47, 22)
+        Me.quesType4.TabIndex = 174
+        Me.quesType4.TextAlign = System.Windows.Forms.HorizontalAlignment.Center
+        '
+        'Label7
+        '
+        Me.Label7.AutoSize = True
+        Me.Label7.BackColor = System.Drawing.Color.Transparent
+        Me.Label7.Location = New System.Drawing.Point(7, 9)
+        Me.Label7.Name = "Label7"
+        Me.Label7.Size = New System.Drawing.Size(79, 13)
+        Me.Label7.TabIndex = 204
+        Me.Label7.Text = "Total questions"
+        '
+        'quesType3
+        '
+        Me.quesType3.Enabled = False
+        Me.quesType3.Font = New System.Drawing.Font("Microsoft Sans Serif", 9.75!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.quesType3.Location = New System.Drawing.Point(187, 65)
+        Me.quesType3.Maximum = New Decimal(New Integer() {25, 0, 0, 0})
+        Me.quesType3.Name = "quesType3"
+        Me.quesType3.Size = New System.Drawing.Size(47, 22)
+        Me.quesType3.TabIndex = 173
+        Me.quesType3.TextAlign = System.Windows.Forms.HorizontalAlignment.Center
+        '
+        'total
+        '
+        Me.total.BackColor = System.Drawing.Color.White
+        Me.total.Enabled = False
+        Me.total.Font = New System.Drawing.Font("Microsoft Sans Serif", 9.75!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.total.Location = New System.Drawing.Point(351, 103)
+        Me.total.Name = "total"
+        Me.total.ReadOnly = True
+        Me.total.Size = New System.Drawing.Size(39, 22)
+        Me.total.TabIndex = 203
+        Me.total.Text = "0"
+        Me.total.TextAlign = System.Windows.Forms.HorizontalAlignment.Center
+        '
+        'wholeNumbers
+        '
+        Me.wholeNumbers.AutoSize = True
+        Me.wholeNumbers.BackColor = System.Drawing.Color.Transparent
+        Me.wholeNumbers.BackgroundImageLayout = System.Windows.Forms.ImageLayout.Stretch
+        Me.wholeNumbers.Enabled = False
+        Me.wholeNumbers.Location = New System.Drawing.Point(9, 6)
+        Me.wholeNumbers.Name = "wholeNumbers"
+        Me.wholeNumbers.Size = New System.Drawing.Size(102, 17)
+        Me.wholeNumbers.TabIndex = 180
+        Me.wholeNumbers.Text = "Integer Answers"
+        Me.wholeNumbers.UseVisualStyleBackColor = False
+        '
+        'wholeNumbersCount
+        '
+        Me.wholeNumbersCount.Enabled = False
+        Me.wholeNumbersCount.Font = New System.Drawing.Font("Microsoft Sans Serif", 9.75!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.wholeNumbersCount.Location = New System.Drawing.Point(532, 12)
+        Me.wholeNumbersCount.Maximum = New Decimal(New Integer() {25, 0, 0, 0})
+        Me.wholeNumbersCount.Name = "wholeNumbersCount"
+        Me.wholeNumbersCount.ReadOnly = True
+        Me.wholeNumbersCount.Size = New System.Drawing.Size(47, 22)
+        Me.wholeNumbersCount.TabIndex = 181
+        Me.wholeNumbersCount.TextAlign = System.Windows.Forms.HorizontalAlignment.Center
+        '
+        'fractions
+        '
+        Me.fractions.AutoSize = True
+        Me.fractions.BackColor = System.Drawing.Color.Transparent
+        Me.fractions.BackgroundImageLayout = System.Windows.Forms.ImageLayout.Stretch
+        Me.fractions.Enabled = False
+        Me.fractions.Location = New System.Drawing.Point(8, 29)
+        Me.fractions.Name = "fractions"
+        Me.fractions.Size = New System.Drawing.Size(107, 17)
+        Me.fractions.TabIndex = 182
+        Me.fractions.Text = "Fraction Answers"
+        Me.fractions.UseVisualStyleBackColor = False
+        '
+        'fractionCount
+        '
+        Me.fractionCount.Enabled = False
+        Me.fractionCount.Font = New System.Drawing.Font("Microsoft Sans Serif", 9.75!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.fractionCount.Location = New System.Drawing.Point(532, 35)
+        Me.fractionCount.Maximum = New Decimal(New Integer() {25, 0, 0, 0})
+        Me.fractionCount.Name = "fractionCount"
+        Me.fractionCount.ReadOnly = True
+        Me.fractionCount.Size = New System.Drawing.Size(47, 22)
+        Me.fractionCount.TabIndex = 183
+        Me.fractionCount.TextAlign = System.Windows.Forms.HorizontalAlignment.Center
+        '
+        'quesType5
+        '
+        Me.quesType5.Enabled = False
+        Me.quesType5.Font = New System.Drawing.Font("Microsoft Sans Serif", 9.75!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.quesType5.Location = New System.Drawing.Point(187, 111)
+        Me.quesType5.Maximum = New Decimal(New Integer() {25, 0, 0, 0})
+        Me.quesType5.Name = "quesType5"
+        Me.quesType5.Size = New System.Drawing.Size(47, 22)
+        Me.quesType5.TabIndex = 175
+        Me.quesType5.TextAlign = System.Windows.Forms.HorizontalAlignment.Center
+        '
+        'quesType1
+        '
+        Me.quesType1.Enabled = False
+        Me.quesType1.Font = New System.Drawing.Font("Microsoft Sans Serif", 9.75!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.quesType1.Location = New System.Drawing.Point(187, 19)
+        Me.quesType1.Maximum = New Decimal(New Integer() {25, 0, 0, 0})
+        Me.quesType1.Name = "quesType1"
+        Me.quesType1.Size = New System.Drawing.Size(47, 22)
+        Me.quesType1.TabIndex = 171
+        Me.quesType1.TextAlign = System.Windows.Forms.HorizontalAlignment.Center
+        '
+        'quesType2
+        '
+        Me.quesType2.Enabled = False
+        Me.quesType2.Font = New System.Drawing.Font("Microsoft Sans Serif", 9.75!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.quesType2.Location = New System.Drawing.Point(187, 42)
+        Me.quesType2.Maximum = New Decimal(New Integer() {25, 0, 0, 0})
+        Me.quesType2.Name = "quesType2"
+        Me.quesType2.Size = New System.Drawing.Size(47, 22)
+        Me.quesType2.TabIndex = 172
+        Me.quesType2.TextAlign = System.Windows.Forms.HorizontalAlignment.Center
+        '
+        'xAnswerLabel
+        '
+        Me.xAnswerLabel.AutoSize = True
+        Me.xAnswerLabel.Image = My.Resources.Resources.panelBackGround
+        Me.xAnswerLabel.Location = New System.Drawing.Point(13, 47)
+        Me.xAnswerLabel.Name = "xAnswerLabel"
+        Me.xAnswerLabel.Size = New System.Drawing.Size(176, 26)
+        Me.xAnswerLabel.TabIndex = 201
+        Me.xAnswerLabel.Text = "Choose a  maximum absolute value " & Global.Microsoft.VisualBasic.ChrW(13) & Global.Microsoft.VisualBasic.ChrW(10) & "answer for the equ" & _
+            "ation(s)."
+        '
+        'Label4
+        '
+        Me.Label4.AutoSize = True
+        Me.Label4.BackColor = System.Drawing.Color.Transparent
+        Me.Label4.Location = New System.Drawing.Point(11, 8)
+        Me.Label4.Name = "Label4"
+        Me.Label4.Size = New System.Drawing.Size(95, 13)
+        Me.Label4.TabIndex = 200
+        Me.Label4.Text = "Choose a variable."
+        '
+        'variable
+        '
+        Me.variable.BackColor = System.Drawing.Color.White
+        Me.variable.Enabled = False
+        Me.variable.Font = New System.Drawing.Font("Microsoft Sans Serif", 9.75!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.variable.Location = New System.Drawing.Point(31, 23)
+        Me.variable.Name = "variable"
+        Me.variable.ReadOnly = True
+        Me.variable.Size = New System.Drawing.Size(26, 22)
+        Me.variable.TabIndex = 199
+        Me.variable.Text = "x"
+        Me.variable.TextAlign = System.Windows.Forms.HorizontalAlignment.Center
+        '
+        'toggleQuestions
+        '
+        Me.toggleQuestions.AutoSize = True
+        Me.toggleQuestions.BackColor = System.Drawing.Color.Transparent
+        Me.toggleQuestions.BackgroundImageLayout = System.Windows.Forms.ImageLayout.Stretch
+        Me.toggleQuestions.Location = New System.Drawing.Point(8, 91)
+        Me.toggleQuestions.Name = "toggleQuestions"
+        Me.toggleQuestions.Size = New System.Drawing.Size(107, 17)
+        Me.toggleQuestions.TabIndex = 197
+        Me.toggleQuestions.Text = "Shuffle questions"
+        Me.toggleQuestions.UseVisualStyleBackColor = False
+        '
+        'toggleAnswers
+        '
+        Me.toggleAnswers.AutoSize = True
+        Me.toggleAnswers.BackColor = System.Drawing.Color.Transparent
+        Me.toggleAnswers.BackgroundImageLayout = System.Windows.Forms.ImageLayout.Stretch
+        Me.toggleAnswers.Enabled = False
+        Me.toggleAnswers.Location = New System.Drawing.Point(8, 113)
+        Me.toggleAnswers.Name = "toggleAnswers"
+        Me.toggleAnswers.Size = New System.Drawing.Size(101, 17)
+        Me.toggleAnswers.TabIndex = 196
+        Me.toggleAnswers.Text = "Shuffle answers"
+        Me.toggleAnswers.UseVisualStyleBackColor = False
+        '
+        'openEnded
+        '
+        Me.openEnded.AutoSize = True
+        Me.openEnded.BackColor = System.Drawing.Color.Transparent
+        Me.openEnded.Location = New System.Drawing.Point(9, 30)
+        Me.openEnded.Name = "openEnded"
+        Me.openEnded.Size = New System.Drawing.Size(97, 17)
+        Me.openEnded.TabIndex = 1
+        Me.openEnded.Text = "Free Response"
+        Me.openEnded.UseVisualStyleBackColor = False
+        '
+        'multChoice
+        '
+        Me.multChoice.AutoSize = True
+        Me.multChoice.BackColor = System.Drawing.Color.Transparent
+        Me.multChoice.Checked = True
+        Me.multChoice.Location = New System.Drawing.Point(8, 7)
+        Me.multChoice.Name = "multChoice"
+        Me.multChoice.Size = New System.Drawing.Size(97, 17)
+        Me.multChoice.TabIndex = 0
+        Me.multChoice.TabStop = True
+        Me.multChoice.Text = "Multiple Choice"
+        Me.multChoice.UseVisualStyleBackColor = False
+        '
+        'ProgressBar1
+        '
+        Me.ProgressBar1.BackColor = System.Drawing.SystemColors.Control
+        Me.ProgressBar1.ForeColor = System.Drawing.Color.FromArgb(CType(CType(0, Byte), Integer), CType(CType(192, Byte), Integer), CType(CType(0, Byte), Integer))
+        Me.ProgressBar1.Location = New System.Drawing.Point(94, 428)
+        Me.ProgressBar1.Name = "ProgressBar1"
+        Me.ProgressBar1.Size = New System.Drawing.Size(500, 17)
+        Me.ProgressBar1.Step = 100
+        Me.ProgressBar1.TabIndex = 193
+        Me.ProgressBar1.Visible = False
+        '
+        'warnings
+        '
+        Me.warnings.AutoSize = True
+        Me.warnings.BackColor = System.Drawing.Color.Transparent
+        Me.warnings.Font = New System.Drawing.Font("Microsoft Sans Serif", 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.warnings.Location = New System.Drawing.Point(282, 377)
+        Me.warnings.Name = "warnings"
+        Me.warnings.Size = New System.Drawing.Size(69, 13)
+        Me.warnings.TabIndex = 192
+        Me.warnings.Text = "No warnings."
+        '
+        'separator
+        '
+        Me.separator.AutoSize = True
+        Me.separator.BackColor = System.Drawing.Color.Transparent
+        Me.separator.BackgroundImageLayout = System.Windows.Forms.ImageLayout.Stretch
+        Me.separator.Location = New System.Drawing.Point(8, 157)
+        Me.separator.Name = "separator"
+        Me.separator.Size = New System.Drawing.Size(104, 30)
+        Me.separator.TabIndex = 191
+        Me.separator.Text = "Include question" & Global.Microsoft.VisualBasic.ChrW(13) & Global.Microsoft.VisualBasic.ChrW(10) & "separator"
+        Me.separator.UseVisualStyleBackColor = False
+        '
+        'Label6
+        '
+        Me.Label6.AutoSize = True
+        Me.Label6.ForeColor = System.Drawing.Color.White
+        Me.Label6.Location = New System.Drawing.Point(713, 388)
+        Me.Label6.Name = "Label6"
+        Me.Label6.Size = New System.Drawing.Size(59, 13)
+        Me.Label6.TabIndex = 190
+        Me.Label6.Text = "Form Scroll"
+        Me.Label6.Visible = False
+        '
+        'pageNum
+        '
+        Me.pageNum.Font = New System.Drawing.Font("Microsoft Sans Serif", 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.pageNum.Location = New System.Drawing.Point(715, 404)
+        Me.pageNum.Minimum = New Decimal(New Integer() {1, 0, 0, 0})
+        Me.pageNum.Name = "pageNum"
+        Me.pageNum.Size = New System.Drawing.Size(52, 20)
+        Me.pageNum.TabIndex = 189
+        Me.pageNum.TextAlign = System.Windows.Forms.HorizontalAlignment.Center
+        Me.pageNum.Value = New Decimal(New Integer() {1, 0, 0, 0})
+        Me.pageNum.Visible = False
+        '
+        'answerPreview
+        '
+        Me.answerPreview.BackColor = System.Drawing.SystemColors.Window
+        Me.answerPreview.Font = New System.Drawing.Font("Courier New", 12.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.answerPreview.Location = New System.Drawing.Point(617, 163)
+        Me.answerPreview.Name = "answerPreview"
+        Me.answerPreview.ReadOnly = True
+        Me.answerPreview.ScrollBars = System.Windows.Forms.RichTextBoxScrollBars.ForcedVertical
+        Me.answerPreview.Size = New System.Drawing.Size(157, 220)
+        Me.answerPreview.TabIndex = 188
+        Me.answerPreview.Text = ""
+        Me.answerPreview.Visible = False
+        '
+        'verticalNumbering
+        '
+        Me.verticalNumbering.AutoSize = True
+        Me.verticalNumbering.BackColor = System.Drawing.Color.Transparent
+        Me.verticalNumbering.BackgroundImageLayout = System.Windows.Forms.ImageLayout.Stretch
+        Me.verticalNumbering.CheckState = My.MySettings.Default.keepAlignment
+        Me.verticalNumbering.DataBindings.Add(New System.Windows.Forms.Binding("CheckState", My.MySettings.Default, "keepAlignment", True, System.Windows.Forms.DataSourceUpdateMode.OnPropertyChanged))
+        Me.verticalNumbering.Location = New System.Drawing.Point(8, 227)
+        Me.verticalNumbering.Name = "verticalNumbering"
+        Me.verticalNumbering.Size = New System.Drawing.Size(113, 17)
+        Me.verticalNumbering.TabIndex = 217
+        Me.verticalNumbering.Text = "Vertical numbering"
+        Me.verticalNumbering.UseVisualStyleBackColor = False
+        '
+        'hints
+        '
+        Me.hints.AutoSize = True
+        Me.hints.BackColor = System.Drawing.Color.Transparent
+        Me.hints.BackgroundImageLayout = System.Windows.Forms.ImageLayout.Stretch
+        Me.hints.CheckState = My.MySettings.Default.keepHints
+        Me.hints.DataBindings.Add(New System.Windows.Forms.Binding("CheckState", My.MySettings.Default, "keepHints", True, System.Windows.Forms.DataSourceUpdateMode.OnPropertyChanged))
+        Me.hints.Location = New System.Drawing.Point(8, 69)
+        Me.hints.Name = "hints"
+        Me.hints.Size = New System.Drawing.Size(116, 17)
+        Me.hints.TabIndex = 213
+        Me.hints.Text = "Turn off mouse tips"
+        Me.hints.UseVisualStyleBackColor = False
+        '
+        'parenthesis
+        '
+        Me.parenthesis.AutoSize = True
+        Me.parenthesis.BackColor = System.Drawing.Color.Transparent
+        Me.parenthesis.BackgroundImageLayout = System.Windows.Forms.ImageLayout.Stretch
+        Me.parenthesis.CheckState = My.MySettings.Default.keepParenthesis
+        Me.parenthesis.DataBindings.Add(New System.Windows.Forms.Binding("CheckState", My.MySettings.Default, "keepParenthesis", True, System.Windows.Forms.DataSourceUpdateMode.OnPropertyChanged))
+        Me.parenthesis.Location = New System.Drawing.Point(8, 192)
+        Me.parenthesis.Name = "parenthesis"
+        Me.parenthesis.Size = New System.Drawing.Size(133, 30)
+        Me.parenthesis.TabIndex = 208
+        Me.parenthesis.Text = "Include parenthesis for" & Global.Microsoft.VisualBasic.ChrW(13) & Global.Microsoft.VisualBasic.ChrW(10) & "some questions"
+        Me.parenthesis.UseVisualStyleBackColor = False
+        '
+        'maxCoeff
+        '
+        Me.maxCoeff.DataBindings.Add(New System.Windows.Forms.Binding("Value", My.MySettings.Default, "keepCoeffValue", True, System.Windows.Forms.DataSourceUpdateMode.OnPropertyChanged))
+        Me.maxCoeff.Font = New System.Drawing.Font("Microsoft Sans Serif", 9.75!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.maxCoeff.Location = New System.Drawing.Point(533, 329)
+        Me.maxCoeff.Maximum = New Decimal(New Integer() {20, 0, 0, 0})
+        Me.maxCoeff.Minimum = New Decimal(New Integer() {5, 0, 0, 0})
+        Me.maxCoeff.Name = "maxCoeff"
+        Me.maxCoeff.Size = New System.Drawing.Size(47, 22)
+        Me.maxCoeff.TabIndex = 187
+        Me.maxCoeff.TextAlign = System.Windows.Forms.HorizontalAlignment.Center
+        Me.maxCoeff.Value = My.MySettings.Default.keepCoeffValue
+        '
+        'maxConstant
+        '
+        Me.maxConstant.DataBindings.Add(New System.Windows.Forms.Binding("Value", My.MySettings.Default, "keepConstValue", True, System.Windows.Forms.DataSourceUpdateMode.OnPropertyChanged))
+        Me.maxConstant.Font = New System.Drawing.Font("Microsoft Sans Serif", 9.75!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.maxConstant.Location = New System.Drawing.Point(533, 297)
+        Me.maxConstant.Maximum = New Decimal(New Integer() {20, 0, 0, 0})
+        Me.maxConstant.Minimum = New Decimal(New Integer() {5, 0, 0, 0})
+        Me.maxConstant.Name = "maxConstant"
+        Me.maxConstant.Size = New System.Drawing.Size(47, 22)
+        Me.maxConstant.TabIndex = 186
+        Me.maxConstant.TextAlign = System.Windows.Forms.HorizontalAlignment.Center
+        Me.maxConstant.Value = My.MySettings.Default.keepConstValue
+        '
+        'maxAnswer
+        '
+        Me.maxAnswer.DataBindings.Add(New System.Windows.Forms.Binding("Value", My.MySettings.Default, "keepAnswerValue", True, System.Windows.Forms.DataSourceUpdateMode.OnPropertyChanged))
+        Me.maxAnswer.Font = New System.Drawing.Font("Microsoft Sans Serif", 9.75!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.maxAnswer.Location = New System.Drawing.Point(533, 265)
+        Me.maxAnswer.Maximum = New Decimal(New Integer() {20, 0, 0, 0})
+        Me.maxAnswer.Minimum = New Decimal(New Integer() {5, 0, 0, 0})
+        Me.maxAnswer.Name = "maxAnswer"
+        Me.maxAnswer.Size = New System.Drawing.Size(47, 22)
+        Me.maxAnswer.TabIndex = 185
+        Me.maxAnswer.TextAlign = System.Windows.Forms.HorizontalAlignment.Center
+        Me.maxAnswer.Value = My.MySettings.Default.keepAnswerValue
+        '
+        'randomVar
+        '
+        Me.randomVar.AutoSize = True
+        Me.randomVar.BackColor = System.Drawing.Color.Transparent
+        Me.randomVar.BackgroundImageLayout = System.Windows.Forms.ImageLayout.Stretch
+        Me.randomVar.CheckState = My.MySettings.Default.keepRandomVar
+        Me.randomVar.DataBindings.Add(New System.Windows.Forms.Binding("CheckState", My.MySettings.Default, "keepRandomVar", True, System.Windows.Forms.DataSourceUpdateMode.OnPropertyChanged))
+        Me.randomVar.Location = New System.Drawing.Point(8, 47)
+        Me.randomVar.Name = "randomVar"
+        Me.randomVar.Size = New System.Drawing.Size(111, 17)
+        Me.randomVar.TabIndex = 198
+        Me.randomVar.Text = "Random variables"
+        Me.randomVar.UseVisualStyleBackColor = False
+        '
+        'Panel1
+        '
+        Me.Panel1.BackgroundImage = My.Resources.Resources.panelBackGround
+        Me.Panel1.BackgroundImageLayout = System.Windows.Forms.ImageLayout.Stretch
+        Me.Panel1.Controls.Add(Me.var)
+        Me.Panel1.Controls.Add(Me.toggleQuestions)
+        Me.Panel1.Controls.Add(Me.verticalNumbering)
+        Me.Panel1.Controls.Add(Me.hints)
+        Me.Panel1.Controls.Add(Me.parenthesis)
+        Me.Panel1.Controls.Add(Me.positiveAnswers)
+        Me.Panel1.Controls.Add(Me.Label4)
+        Me.Panel1.Controls.Add(Me.variable)
+        Me.Panel1.Controls.Add(Me.randomVar)
+        Me.Panel1.Controls.Add(Me.toggleAnswers)
+        Me.Panel1.Controls.Add(Me.separator)
+        Me.Panel1.Location = New System.Drawing.Point(98, 160)
+        Me.Panel1.Name = "Panel1"
+        Me.Panel1.Size = New System.Drawing.Size(176, 264)
+        Me.Panel1.TabIndex = 220
+        '
+        'solutionTypes
+        '
+        Me.solutionTypes.BackgroundImage = My.Resources.Resources.panelBackGround
+        Me.solutionTypes.BackgroundImageLayout = System.Windows.Forms.ImageLayout.Stretch
+        Me.solutionTypes.Controls.Add(Me.unique)
+        Me.solutionTypes.Controls.Add(Me.noSolution)
+        Me.solutionTypes.Controls.Add(Me.infinity)
+        Me.solutionTypes.Location = New System.Drawing.Point(244, 8)
+        Me.solutionTypes.Name = "solutionTypes"
+        Me.solutionTypes.Size = New System.Drawing.Size(159, 87)
+        Me.solutionTypes.TabIndex = 223
+        '
+        'Panel2
+        '
+        Me.Panel2.BackgroundImage = My.Resources.Resources.panelBackGround
+        Me.Panel2.BackgroundImageLayout = System.Windows.Forms.ImageLayout.Stretch
+        Me.Panel2.Controls.Add(Me.openEnded)
+        Me.Panel2.Controls.Add(Me.multChoice)
+        Me.Panel2.Location = New System.Drawing.Point(409, 70)
+        Me.Panel2.Name = "Panel2"
+        Me.Panel2.Size = New System.Drawing.Size(129, 55)
+        Me.Panel2.TabIndex = 224
+        '
+        'Panel3
+        '
+        Me.Panel3.BackgroundImage = My.Resources.Resources.panelBackGround
+        Me.Panel3.BackgroundImageLayout = System.Windows.Forms.ImageLayout.Stretch
+        Me.Panel3.Controls.Add(Me.wholeNumbers)
+        Me.Panel3.Controls.Add(Me.fractions)
+        Me.Panel3.Location = New System.Drawing.Point(409, 9)
+        Me.Panel3.Name = "Panel3"
+        Me.Panel3.Size = New System.Drawing.Size(183, 55)
+        Me.Panel3.TabIndex = 225
+        '
+        'Panel4
+        '
+        Me.Panel4.BackColor = System.Drawing.Color.Transparent
+        Me.Panel4.BackgroundImage = My.Resources.Resources.panelBackGround
+        Me.Panel4.BackgroundImageLayout = System.Windows.Forms.ImageLayout.Stretch
+        Me.Panel4.Controls.Add(Me.Label2)
+        Me.Panel4.Controls.Add(Me.Label1)
+        Me.Panel4.Controls.Add(Me.xAnswerLabel)
+        Me.Panel4.Controls.Add(Me.Label5)
+        Me.Panel4.Location = New System.Drawing.Point(335, 219)
+        Me.Panel4.Name = "Panel4"
+        Me.Panel4.Size = New System.Drawing.Size(257, 154)
+        Me.Panel4.TabIndex = 226
+        '
+        'Panel5
+        '
+        Me.Panel5.BackgroundImage = My.Resources.Resources.panelBackGround
+        Me.Panel5.BackgroundImageLayout = System.Windows.Forms.ImageLayout.Stretch
+        Me.Panel5.Controls.Add(Me.Label7)
+        Me.Panel5.Controls.Add(Me.Label3)
+        Me.Panel5.Location = New System.Drawing.Point(244, 99)
+        Me.Panel5.Name = "Panel5"
+        Me.Panel5.Size = New System.Drawing.Size(159, 56)
+        Me.Panel5.TabIndex = 227
+        '
+        'Panel6
+        '
+        Me.Panel6.BackgroundImage = My.Resources.Resources.panelBackGround
+        Me.Panel6.BackgroundImageLayout = System.Windows.Forms.ImageLayout.Stretch
+        Me.Panel6.Controls.Add(Me.answerTypes)
+        Me.Panel6.Location = New System.Drawing.Point(335, 160)
+        Me.Panel6.Name = "Panel6"
+        Me.Panel6.Size = New System.Drawing.Size(198, 53)
+        Me.Panel6.TabIndex = 228
+        '
+        'userViewQuestions
+        '
+        Me.userViewQuestions.Font = New System.Drawing.Font("Courier New", 6.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.userViewQuestions.ForeColor = System.Drawing.Color.White
+        Me.userViewQuestions.Location = New System.Drawing.Point(0, 0)
+        Me.userViewQuestions.Name = "userViewQuestions"
+        Me.userViewQuestions.ReadOnly = True
+        Me.userViewQuestions.Size = New System.Drawing.Size(476, 416)
+        Me.userViewQuestions.TabIndex = 229
+        Me.userViewQuestions.Text = ""
+        Me.userViewQuestions.Visible = False
+        '
+        'userViewAnswers
+        '
+        Me.userViewAnswers.Font = New System.Drawing.Font("Cordia New", 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.userViewAnswers.Location = New System.Drawing.Point(482, 0)
+        Me.userViewAnswers.Name = "userViewAnswers"
+        Me.userViewAnswers.ReadOnly = True
+        Me.userViewAnswers.Size = New System.Drawing.Size(129, 416)
+        Me.userViewAnswers.TabIndex = 230
+        Me.userViewAnswers.Text = ""
+        Me.userViewAnswers.Visible = False
+        '
+        'panelPreview
+        '
+        Me.panelPreview.Controls.Add(Me.userViewAnswers)
+        Me.panelPreview.Controls.Add(Me.userViewQuestions)
+        Me.panelPreview.Location = New System.Drawing.Point(98, 8)
+        Me.panelPreview.Name = "panelPreview"
+        Me.panelPreview.Size = New System.Drawing.Size(611, 416)
+        Me.panelPreview.TabIndex = 232
+        Me.panelPreview.Visible = False
+        '
+        'printFile
+        '
+        Me.printFile.Enabled = False
+        Me.printFile.ForeColor = System.Drawing.Color.White
+        Me.printFile.Image = CType(resources.GetObject("printFile.Image"), System.Drawing.Image)
+        Me.printFile.ImageTransparentColor = System.Drawing.Color.Magenta
+        Me.printFile.Name = "printFile"
+        Me.printFile.Size = New System.Drawing.Size(77, 20)
+        Me.printFile.Text = "Print"
+        Me.printFile.ToolTipText = "Print current worksheet."
+        '
+        'saveAllButton
+        '
+        Me.saveAllButton.BackColor = System.Drawing.Color.LightGray
+        Me.saveAllButton.Enabled = False
+        Me.saveAllButton.ForeColor = System.Drawing.Color.White
+        Me.saveAllButton.Image = CType(resources.GetObject("saveAllButton.Image"), System.Drawing.Image)
+        Me.saveAllButton.ImageTransparentColor = System.Drawing.Color.Magenta
+        Me.saveAllButton.Name = "saveAllButton"
+        Me.saveAllButton.Size = New System.Drawing.Size(77, 20)
+        Me.saveAllButton.Text = "Save All"
+        Me.saveAllButton.ToolTipText = "Save all worksheets."
+        '
+        'saveOneOnly
+        '
+        Me.saveOneOnly.Enabled = False
+        Me.saveOneOnly.ForeColor = System.Drawing.Color.White
+        Me.saveOneOnly.Image = CType(resources.GetObject("saveOneOnly.Image"), System.Drawing.Image)
+        Me.saveOneOnly.ImageTransparentColor = System.Drawing.Color.Magenta
+        Me.saveOneOnly.Name = "saveOneOnly"
+        Me.saveOneOnly.Size = New System.Drawing.Size(77, 20)
+        Me.saveOneOnly.Text = "Save Only"
+        Me.saveOneOnly.ToolTipText = "Save only this worksheet."
+        '
+        'preview
+        '
+        Me.preview.Enabled = False
+        Me.preview.ForeColor = System.Drawing.Color.White
+        Me.preview.Image = CType(resources.GetObject("preview.Image"), System.Drawing.Image)
+        Me.preview.ImageTransparentColor = System.Drawing.Color.Magenta
+        Me.preview.Name = "preview"
+        Me.preview.Size = New System.Drawing.Size(77, 20)
+        Me.preview.Text = "Preview"
+        Me.preview.ToolTipText = "Preview worksheet"
+        '
+        'generateForms
+        '
+        Me.generateForms.Enabled = False
+        Me.generateForms.ForeColor = System.Drawing.Color.White
+        Me.generateForms.Image = CType(resources.GetObject("generateForms.Image"), System.Drawing.Image)
+        Me.generateForms.ImageTransparentColor = System.Drawing.Color.Magenta
+        Me.generateForms.Name = "generateForms"
+        Me.generateForms.Size = New System.Drawing.Size(77, 20)
+        Me.generateForms.Text = "Generate"
+        Me.generateForms.ToolTipText = "Generate Worksheet"
+        '
+        'createHeader
+        '
+        Me.createHeader.ForeColor = System.Drawing.Color.White
+        Me.createHeader.Image = CType(resources.GetObject("createHeader.Image"), System.Drawing.Image)
+        Me.createHeader.ImageTransparentColor = System.Drawing.Color.Magenta
+        Me.createHeader.Name = "createHeader"
+        Me.createHeader.Size = New System.Drawing.Size(77, 20)
+        Me.createHeader.Text = "Header"
+        Me.createHeader.ToolTipText = "Create header for worksheet."
+        '
+        'numForms
+        '
+        Me.numForms.AutoSize = False
+        Me.numForms.DropDownWidth = 35
+        Me.numForms.Items.AddRange(New Object() {"1", "2", "3", "4", "5", "6", "7", "8", "9", "10"})
+        Me.numForms.MaxDropDownItems = 5
+        Me.numForms.Name = "numForms"
+        Me.numForms.Size = New System.Drawing.Size(30, 23)
+        Me.numForms.Text = "1"
+        Me.numForms.ToolTipText = "Choose the number" & Global.Microsoft.VisualBasic.ChrW(13) & Global.Microsoft.VisualBasic.ChrW(10) & "of forms."
+        '
+        'clear
+        '
+        Me.clear.Enabled = False
+        Me.clear.ForeColor = System.Drawing.Color.White
+        Me.clear.Image = CType(resources.GetObject("clear.Image"), System.Drawing.Image)
+        Me.clear.ImageTransparentColor = System.Drawing.Color.Magenta
+        Me.clear.Name = "clear"
+        Me.clear.Size = New System.Drawing.Size(77, 20)
+        Me.clear.Text = "Clear"
+        Me.clear.ToolTipText = "Clear questions and" & Global.Microsoft.VisualBasic.ChrW(13) & Global.Microsoft.VisualBasic.ChrW(10) & "answers."
+        '
+        'ToolStripSeparator1
+        '
+        Me.ToolStripSeparator1.Name = "ToolStripSeparator1"
+        Me.ToolStripSeparator1.Size = New System.Drawing.Size(77, 6)
+        '
+        'ToolStripLabel1
+        '
+        Me.ToolStripLabel1.IsLink = True
+        Me.ToolStripLabel1.LinkColor = System.Drawing.Color.White
+        Me.ToolStripLabel1.Name = "ToolStripLabel1"
+        Me.ToolStripLabel1.Size = New System.Drawing.Size(77, 15)
+        Me.ToolStripLabel1.Text = "Go To Ralnonix"
+        '
+        'ToolStrip1
+        '
+        Me.ToolStrip1.BackColor = System.Drawing.Color.LightGray
+        Me.ToolStrip1.BackgroundImage = My.Resources.Resources.toolBarColor_copy
+        Me.ToolStrip1.BackgroundImageLayout = System.Windows.Forms.ImageLayout.Stretch
+        Me.ToolStrip1.Dock = System.Windows.Forms.DockStyle.Left
+        Me.ToolStrip1.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.printFile, Me.saveAllButton, Me.saveOneOnly, Me.preview, Me.generateForms, Me.createHeader, Me.numForms, Me.clear, Me.ToolStripSeparator1, Me.ToolStripLabel1})
+        Me.ToolStrip1.Location = New System.Drawing.Point(0, 0)
+        Me.ToolStrip1.Name = "ToolStrip1"
+        Me.ToolStrip1.Size = New System.Drawing.Size(80, 462)
+        Me.ToolStrip1.TabIndex = 184
+        Me.ToolStrip1.Text = "ToolStrip1"
+        '
+        'fPreview
+        '
+        Me.AutoScaleDimensions = New System.Drawing.SizeF(6.0!, 13.0!)
+        Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
+        Me.BackColor = System.Drawing.SystemColors.ControlDark
+        Me.BackgroundImage = My.Resources.Resources.toolStripColor
+        Me.BackgroundImageLayout = System.Windows.Forms.ImageLayout.Stretch
+        Me.ClientSize = New System.Drawing.Size(603, 462)
+        Me.Controls.Add(Me.largePreview)
+        Me.Controls.Add(Me.questionPreview)
+        Me.Controls.Add(Me.warnings)
+        Me.Controls.Add(Me.Panel2)
+        Me.Controls.Add(Me.Panel1)
+        Me.Controls.Add(Me.problemsPerPage)
+        Me.Controls.Add(Me.totalPagez)
+        Me.Controls.Add(Me.uniqueCount)
+        Me.Controls.Add(Me.noSolutionCount)
+        Me.Controls.Add(Me.infinityCount)
+        Me.Controls.Add(Me.maxCoeff)
+        Me.Controls.Add(Me.maxConstant)
+        Me.Controls.Add(Me.quesType4)
+        Me.Controls.Add(Me.quesType3)
+        Me.Controls.Add(Me.total)
+        Me.Controls.Add(Me.wholeNumbersCount)
+        Me.Controls.Add(Me.fractionCount)
+        Me.Controls.Add(Me.quesType5)
+        Me.Controls.Add(Me.quesType1)
+        Me.Controls.Add(Me.quesType2)
+        Me.Controls.Add(Me.maxAnswer)
+        Me.Controls.Add(Me.ProgressBar1)
+        Me.Controls.Add(Me.Label6)
+        Me.Controls.Add(Me.pageNum)
+        Me.Controls.Add(Me.answerPreview)
+        Me.Controls.Add(Me.ToolStrip1)
+        Me.Controls.Add(Me.questionTypes)
+        Me.Controls.Add(Me.solutionTypes)
+        Me.Controls.Add(Me.Panel3)
+        Me.Controls.Add(Me.Panel6)
+        Me.Controls.Add(Me.Panel4)
+        Me.Controls.Add(Me.Panel5)
+        Me.Controls.Add(Me.panelPreview)
+        Me.Icon = CType(resources.GetObject("$this.Icon"), System.Drawing.Icon)
+        Me.Name = "fPreview"
+        Me.Text = "Linear Equation Creator"
+        CType(Me.problemsPerPage, System.ComponentModel.ISupportInitialize).EndInit()
+        Me.questionTypes.ResumeLayout(False)
+        Me.questionTypes.PerformLayout()
+        CType(Me.uniqueCount, System.ComponentModel.ISupportInitialize).EndInit()
+        CType(Me.noSolutionCount, System.ComponentModel.ISupportInitialize).EndInit()
+        CType(Me.infinityCount, System.ComponentModel.ISupportInitialize).EndInit()
+        CType(Me.quesType4, System.ComponentModel.ISupportInitialize).EndInit()
+        CType(Me.quesType3, System.ComponentModel.ISupportInitialize).EndInit()
+        CType(Me.wholeNumbersCount, System.ComponentModel.ISupportInitialize).EndInit()
+        CType(Me.fractionCount, System.ComponentModel.ISupportInitialize).EndInit()
+        CType(Me.quesType5, System.ComponentModel.ISupportInitialize).EndInit()
+        CType(Me.quesType1, System.ComponentModel.ISupportInitialize).EndInit()
+        CType(Me.quesType2, System.ComponentModel.ISupportInitialize).EndInit()
+        CType(Me.pageNum, System.ComponentModel.ISupportInitialize).EndInit()
+        CType(Me.maxCoeff, System.ComponentModel.ISupportInitialize).EndInit()
+        CType(Me.maxConstant, System.ComponentModel.ISupportInitialize).EndInit()
+        CType(Me.maxAnswer, System.ComponentModel.ISupportInitialize).EndInit()
+        Me.Panel1.ResumeLayout(False)
+        Me.Panel1.PerformLayout()
+        Me.solutionTypes.ResumeLayout(False)
+        Me.solutionTypes.PerformLayout()
+        Me.Panel2.ResumeLayout(False)
+        Me.Panel2.PerformLayout()
+        Me.Panel3.ResumeLayout(False)
+        Me.Panel3.PerformLayout()
+        Me.Panel4.ResumeLayout(False)
+        Me.Panel4.PerformLayout()
+        Me.Panel5.ResumeLayout(False)
+        Me.Panel5.PerformLayout()
+        Me.Panel6.ResumeLayout(False)
+        Me.Panel6.PerformLayout()
+        Me.panelPreview.ResumeLayout(False)
+        Me.ToolStrip1.ResumeLayout(False)
+        Me.ToolStrip1.PerformLayout()
+        Me.ResumeLayout(False)
+        Me.PerformLayout()
+
+    End Sub
+    Friend WithEvents var As System.Windows.Forms.VScrollBar
+    Friend WithEvents questionPreview As System.Windows.Forms.RichTextBox
+    Friend WithEvents verticalNumbering As System.Windows.Forms.CheckBox
+    Friend WithEvents unique As System.Windows.Forms.CheckBox
+    Friend WithEvents ToolTip1 As System.Windows.Forms.ToolTip
+    Friend WithEvents Label5 As System.Windows.Forms.Label
+    Friend WithEvents problemsPerPage As System.Windows.Forms.NumericUpDown
+    Friend WithEvents hints As System.Windows.Forms.CheckBox
+    Friend WithEvents totalPagez As System.Windows.Forms.TextBox
+    Friend WithEvents noSolution As System.Windows.Forms.CheckBox
+    Friend WithEvents infinity As System.Windows.Forms.CheckBox
+    Friend WithEvents level2 As System.Windows.Forms.CheckBox
+    Friend WithEvents level3 As System.Windows.Forms.CheckBox
+    Friend WithEvents level1 As System.Windows.Forms.CheckBox
+    Friend WithEvents Label3 As System.Windows.Forms.Label
+    Friend WithEvents PrintDialog1 As System.Windows.Forms.PrintDialog
+    Friend WithEvents uniqueCount As System.Windows.Forms.NumericUpDown
+    Friend WithEvents noSolutionCount As System.Windows.Forms.NumericUpDown
+    Friend WithEvents infinityCount As System.Windows.Forms.NumericUpDown
+    Friend WithEvents parenthesis As System.Windows.Forms.CheckBox
+    Friend WithEvents positiveAnswers As System.Windows.Forms.CheckBox
+    Friend WithEvents Label2 As System.Windows.Forms.Label
+    Friend WithEvents maxCoeff As System.Windows.Forms.NumericUpDown
+    Friend WithEvents Label1 As System.Windows.Forms.Label
+    Friend WithEvents maxConstant As System.Windows.Forms.NumericUpDown
+    Friend WithEvents quesType4 As System.Windows.Forms.NumericUpDown
+    Friend WithEvents Label7 As System.Windows.Forms.Label
+    Friend WithEvents quesType3 As System.Windows.Forms.NumericUpDown
+    Friend WithEvents total As System.Windows.Forms.TextBox
+    Friend WithEvents wholeNumbers As System.Windows.Forms.CheckBox
+    Friend WithEvents wholeNumbersCount As System.Windows.Forms.NumericUpDown
+    Friend WithEvents fractions As System.Windows.Forms.CheckBox
+    Friend WithEvents fractionCount As System.Windows.Forms.NumericUpDown
+    Friend WithEvents answerTypes As System.Windows.Forms.CheckBox
+    Friend WithEvents quesType5 As System.Windows.Forms.NumericUpDown
+    Friend WithEvents quesType1 As System.Windows.Forms.NumericUpDown
+    Friend WithEvents quesType2 As System.Windows.Forms.NumericUpDown
+    Friend WithEvents xAnswerLabel As System.Windows.Forms.Label
+    Friend WithEvents maxAnswer As System.Windows.Forms.NumericUpDown
+    Friend WithEvents Label4 As System.Windows.Forms.Label
+    Friend WithEvents variable As System.Windows.Forms.TextBox
+    Friend WithEvents randomVar As System.Windows.Forms.CheckBox
+    Friend WithEvents toggleQuestions As System.Windows.Forms.CheckBox
+    Friend WithEvents toggleAnswers As System.Windows.Forms.CheckBox
+    Friend WithEvents openEnded As System.Windows.Forms.RadioButton
+    Friend WithEvents multChoice As System.Windows.Forms.RadioButton
+    Friend WithEvents ProgressBar1 As System.Windows.Forms.ProgressBar
+    Friend WithEvents warnings As System.Windows.Forms.Label
+    Friend WithEvents separator As System.Windows.Forms.CheckBox
+    Friend WithEvents Label6 As System.Windows.Forms.Label
+    Friend WithEvents pageNum As System.Windows.Forms.NumericUpDown
+    Friend WithEvents answerPreview As System.Windows.Forms.RichTextBox
+    Friend WithEvents twoStep As System.Windows.Forms.CheckBox
+    Friend WithEvents oneStep As System.Windows.Forms.CheckBox
+    Friend WithEvents Panel1 As System.Windows.Forms.Panel
+    Friend WithEvents questionTypes As System.Windows.Forms.Panel
+    Friend WithEvents solutionTypes As System.Windows.Forms.Panel
+    Friend WithEvents Panel2 As System.Windows.Forms.Panel
+    Friend WithEvents Panel3 As System.Windows.Forms.Panel
+    Friend WithEvents Panel4 As System.Windows.Forms.Panel
+    Friend WithEvents Panel5 As System.Windows.Forms.Panel
+    Friend WithEvents Panel6 As System.Windows.Forms.Panel
+    Friend WithEvents userViewQuestions As System.Windows.Forms.RichTextBox
+    Friend WithEvents userViewAnswers As System.Windows.Forms.RichTextBox
+    Friend WithEvents largePreview As System.Windows.Forms.Button
+    Friend WithEvents panelPreview As System.Windows.Forms.Panel
+    Friend WithEvents printFile As System.Windows.Forms.ToolStripButton
+    Friend WithEvents saveAllButton As System.Windows.Forms.ToolStripButton
+    Friend WithEvents saveOneOnly As System.Windows.Forms.ToolStripButton
+    Friend WithEvents preview As System.Windows.Forms.ToolStripButton
+    Friend WithEvents generateForms As System.Windows.Forms.ToolStripButton
+    Friend WithEvents createHeader As System.Windows.Forms.ToolStripButton
+    Friend WithEvents numForms As System.Windows.Forms.ToolStripComboBox
+    Friend WithEvents clear As System.Windows.Forms.ToolStripButton
+    Friend WithEvents ToolStripSeparator1 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ToolStripLabel1 As System.Windows.Forms.ToolStripLabel
+    Friend WithEvents ToolStrip1 As System.Windows.Forms.ToolStrip
+End Class

@@ -1,0 +1,108 @@
+Module pmMultiForm
+    Public numberOfForms As Integer
+    Public wsQues()() As String
+    Public wsAns()() As String
+    Public wsLetter()() As String
+    Public wsAnswerPos()()() As String
+    Public tempAnswerPos()()() As String
+    Public wsP()() As String
+    Private place As Integer
+    Private i As Integer
+    Private temp As Integer
+    Private rand As Integer
+    Private numerator As Integer
+    Private denominator As Integer
+    Private count As Integer
+    Private questionIndex() As Integer
+    Private answerIndex() As Integer
+    Private tempNumber As Decimal
+    Private tempAnswer As Decimal
+
+    ''' <summary>
+    ''' Builds numberOfForms versions of the worksheet from the pool in pmQuesType, stored as
+    ''' [form][question] arrays, then shows form 0.
+    ''' </summary>
+    Sub multiForm()
+        Dim page As Integer = 0
+        numberOfForms = Val(fPreview.numForms.SelectedItem)
+
+        For whichForm = 0 To numberOfForms - 1
+            'redim list arrays
+            ReDim Preserve wsAnswerPos(whichForm)
+            ReDim Preserve wsQues(whichForm)
+            ReDim Preserve wsAns(whichForm)
+            ReDim Preserve wsLetter(whichForm)
+            ReDim Preserve tempAnswerPos(whichForm)
+            ReDim Preserve wsP(whichForm)
+
+            'assign questionIndex
+            For q = 0 To pmQuesType.question.Length - 1
+                ReDim Preserve questionIndex(q)
+                questionIndex(q) = q
+            Next
+
+            'randomize questionIndex
+            For Each where In questionIndex
+                ' The loop walks the values, not the positions, but the array always holds a
+                ' permutation of 0 to Length - 1, so every value is a valid index to swap with.
+                rand = Int(Rnd() * pmQuesType.question.Length)
+                temp = questionIndex(where)
+                questionIndex(where) = questionIndex(rand)
+                questionIndex(rand) = temp
+            Next
+
+            'create worksheet list
+            For page = 0 To pmQuesType.totalQuestions - 1 Step 1
+                ReDim Preserve wsAnswerPos(whichForm)(0 To page)
+                ReDim Preserve wsQues(whichForm)(0 To page)
+                ReDim Preserve wsAns(whichForm)(0 To page)
+                ReDim Preserve wsLetter(whichForm)(0 To page)
+                ReDim Preserve wsP(whichForm)(0 To page)
+                ReDim Preserve tempAnswerPos(whichForm)(0 To page)
+
+                ' With question shuffling off, every form uses pool order, which requires
+                ' totalQuestions to be no larger than the pool.
+                wsQues(whichForm)(page) = IIf(fPreview.toggleQuestions.Checked, pmQuesType.question(questionIndex(page)), pmQuesType.question(page))
+                wsAns(whichForm)(page) = IIf(fPreview.toggleQuestions.Checked, pmQuesType.answer(questionIndex(page)), pmQuesType.answer(page))
+                wsAnswerPos(whichForm)(page) = IIf(fPreview.toggleQuestions.Checked, pmQuesType.answerPos(questionIndex(page)), pmQuesType.answerPos(page))
+                ' tempAnswerPos keeps the unshuffled choices so the shuffle below can read them
+                ' while wsAnswerPos is rewritten.
+                tempAnswerPos(whichForm)(page) = IIf(fPreview.toggleQuestions.Checked, pmQuesType.answerPos(questionIndex(page)), pmQuesType.answerPos(page))
+                wsLetter(whichForm)(page) = IIf(fPreview.toggleQuestions.Checked, pmQuesType.letter(questionIndex(page)), pmQuesType.letter(page))
+                wsP(whichForm)(page) = IIf(fPreview.toggleQuestions.Checked, pmQuesType.p(questionIndex(page)), pmQuesType.p(page))
+
+                'only shuffle answers if enabled and there is more than one form
+                If fPreview.toggleAnswers.Checked And Val(fPreview.numForms.Text) > 1 Then
+                    For n = 0 To 3
+                        ReDim Preserve answerIndex(n)
+                        answerIndex(n) = n
+                    Next
+
+                    'mix up letters
+                    For Each where In answerIndex
+                        rand = Int(Rnd() * 4)
+                        temp = answerIndex(where)
+                        answerIndex(where) = answerIndex(rand)
+                        answerIndex(rand) = temp
+                    Next
+
+                    'randomly assign answers to a b c and d
+                    For n = 0 To 3
+                        ' ReDim Preserve allocates a new array, so wsAnswerPos stops sharing the
+                        ' pool's array before it is written, and pmQuesType.answerPos and
+                        ' tempAnswerPos keep the original order for the other forms.
+                        ReDim Preserve wsAnswerPos(whichForm)(page)(0 To n)
+                        wsAnswerPos(whichForm)(page)(n) = tempAnswerPos(whichForm)(page)(answerIndex(n))
+                        ' The correct choice was at position p; when answerIndex(n) equals p, it
+                        ' has moved to n. Example: p = 2 and answerIndex = {3, 2, 0, 1} gives the
+                        ' letter for position 1.
+                        If answerIndex(n) = wsP(whichForm)(page) Then
+                            wsLetter(whichForm)(page) = pmGetLetter.getLetter(n)
+                        End If
+                    Next
+                End If
+            Next
+        Next
+        pmCreateForm.createWorksheet(0)
+    End Sub
+End Module
