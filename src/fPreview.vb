@@ -210,6 +210,28 @@ Public Class fPreview
         userViewAnswers.Visible = True
     End Sub
 
+    ''' <summary>
+    ''' Colours the repeated questions of the form shown blue in questionPreview. questRepeat labels
+    ''' them by their place in the pool, so each is found in the form by its text.
+    ''' </summary>
+    Private Sub colorText()
+        Dim repeated As New ArrayList
+        For Each poolLabel As String In questRepeat
+            repeated.Add(question(Val(poolLabel) - 1))
+        Next
+        For k As Integer = 0 To totalQuestions - 1
+            If repeated.Contains(wsQues(pageNum.Value - 1)(k)) Then
+                Dim formLabel As String = IIf(k + 1 < 10, " ", "") & (k + 1) & ". "
+                Dim start As Integer = questionPreview.Text.IndexOf(formLabel)
+                If start >= 0 Then
+                    questionPreview.Select(start, formLabel.Length + Len(wsQues(pageNum.Value - 1)(k)))
+                    questionPreview.SelectionColor = Color.Blue
+                End If
+            End If
+        Next
+        questionPreview.Select(0, 0)
+    End Sub
+
     Private Sub total_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles total.TextChanged
         generateForms.Enabled = IIf(Val(total.Text) > 0, True, False) ' Enables the generate forms button when the total number of questions is at least 1.
         printFile.Enabled = IIf(Val(total.Text) > 0 And Not questionPreview.Text = "", True, False) 'Enables the printFile button when the total number of problems is greater than 0 and the user has generated a worksheet.
