@@ -131,12 +131,12 @@ Public Class fPreview
         cbQuestype.Clear()
         cbQuestnum.Clear()
         clear.Enabled = True
+        ' If the value was not already 1, this raises pageNum_ValueChanged, which rebuilds the
+        ' preview for the old first form, so the previews are cleared after it.
+        pageNum.Value = 1
         questionPreview.Clear()
         answerPreview.Clear()
         tempQuestList.Clear()
-        ' If the value was not already 1, this raises pageNum_ValueChanged, which rebuilds the
-        ' preview for the first form.
-        pageNum.Value = 1
         ProgressBar1.Show()
         questionType() ' Calls the function questionType to generate the questions.
         If questRepeat.Count > 0 Then ' If there is a repeated question let the user know.

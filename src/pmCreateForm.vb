@@ -157,6 +157,8 @@ Module pmCreateForm
 						' Sizes the final gap to use up the rest of the 721-point page.
 						.questionPreview.SelectionFont = New Font(.questionPreview.Font.FontFamily, 721 - l)
 					End If
+					' Text appended after a gap keeps the box's own font, not the gap's.
+					.questionPreview.Select(.questionPreview.TextLength, 0) : .questionPreview.SelectionFont = .questionPreview.Font
 					If .separator.Checked = True And k < (j1 + colCount) - 1 Then
 						.questionPreview.AppendText("_______________________________________________________________________" & vbLf)
 					End If

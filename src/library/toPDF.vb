@@ -60,6 +60,7 @@ Namespace library
                         page = New List(Of KeyValuePair(Of String, Font))
                         used = 0
                     End If
+                    If start >= box.TextLength Then Exit For
                     ' A line takes the font of its first character, or of its line break when it is
                     ' blank.
                     box.Select(start, 1)
