@@ -169,7 +169,8 @@ Public Class fPreview
                 userViewAnswers.SelectAll()
             End If
             Dim start As Integer = IIf(i = 0, userViewQuestions.SelectionStart, userViewAnswers.SelectionStart) ' Sets the selectionStart equal to either userViewQuestions or userViewAnswers depending on the instance count of i.
-            Dim length As Integer = IIf(i = 0, userViewQuestions.SelectionLength, userViewAnswers.SelectionLength) ' Sets the selectionLength equal to either userViewQuestions or userViewAnswers depending on the instance count of i.
+            ' The length is the text's own, as a hidden box's selection is empty under Mono.
+            Dim length As Integer = IIf(i = 0, userViewQuestions.TextLength, userViewAnswers.TextLength) ' Sets the length to that of either userViewQuestions or userViewAnswers depending on the instance count of i.
             ' Fonts are changed one character at a time so that each character keeps its own face
             ' and style. SelectionFont comes back as Nothing for a selection holding mixed fonts,
             ' and such characters are left unchanged.
@@ -181,9 +182,11 @@ Public Class fPreview
                     userViewAnswers.SelectionStart = start + k
                     userViewAnswers.SelectionLength = 1
                 End If
-                Dim selectionFont As Font = IIf(i = 0, userViewQuestions.SelectionFont, userViewAnswers.SelectionFont)
+                ' If reads only the box in hand: an empty box's SelectionFont throws under Mono.
+                Dim selectionFont As Font = If(i = 0, userViewQuestions.SelectionFont, userViewAnswers.SelectionFont)
                 ' Changes the font size showing the questions and answers to be consistent.
-                If selectionFont IsNot Nothing Then
+                ' Under Mono the break of a blank line selects as nothing, and that line keeps its size.
+                If selectionFont IsNot Nothing And IIf(i = 0, userViewQuestions.SelectionLength, userViewAnswers.SelectionLength) > 0 Then
                     If selectionFont.Size = 12 Then
                         If i = 0 Then
                             userViewQuestions.SelectionFont = New Font(selectionFont.Name, 7.5, selectionFont.Style)
