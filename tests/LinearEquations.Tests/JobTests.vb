@@ -88,6 +88,9 @@ Public Class JobTests
         Next
         form.preview.PerformClick()
         Assert.Equal("Preview", form.preview.Text)
+        ' Generating again from form 3 shows the new form 1 alone.
+        form.generateForms.PerformClick()
+        Assert.Single(form.questionPreview.Text.Split(vbLf), Function(line) line.StartsWith(" 1. "))
     End Sub
 
     <Fact>

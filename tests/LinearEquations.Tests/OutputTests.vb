@@ -1,0 +1,123 @@
+Imports System.Drawing.Printing
+Imports LinearEquations
+
+''' <summary>
+''' Save Only, Save All and Print, each as far as a test goes without its dialog, and the paging
+''' that they share.
+''' </summary>
+Public Class OutputTests
+
+    ''' <summary>
+    ''' Generates three forms of 20 multiple-choice questions, two pages each.
+    ''' </summary>
+    Private Function threeForms() As fPreview
+        Dim form = start()
+        form.level2.Checked = True
+        form.quesType4.Value = 20
+        form.numForms.SelectedIndex = 2
+        form.generateForms.PerformClick()
+        form.preview.PerformClick()
+        Return form
+    End Function
+
+    ''' <summary>
+    ''' Checks that the pages hold form number's questions, then its key on a page of its own.
+    ''' </summary>
+    Private Sub holdsForm(ByVal pages() As String, ByVal number As Integer)
+        Assert.Equal(3, pages.Length)
+        For k = 0 To 19
+            Assert.Contains(String.Format(" {0}. {1} ", k + 1, pmMultiForm.wsQues(number)(k)), squeeze(" " & pages(0) & pages(1) & " "))
+            Assert.Contains(String.Format(" {0}. {1} ", k + 1, pmMultiForm.wsLetter(number)(k)), squeeze(" " & pages(2) & " "))
+        Next
+    End Sub
+
+    ''' <summary>
+    ''' Builds the form as pmSaveFile.save does for each file once its dialog has given the name.
+    ''' </summary>
+    Private Sub saveForm(ByVal form As fPreview, ByVal number As Integer, ByVal fileName As String)
+        form.saveOneOnly.Enabled = False
+        form.questionPreview.Clear()
+        form.answerPreview.Clear()
+        pmCreateForm.createWorksheet(number)
+        form.questionPreview.AppendText(form.answerPreview.Text)
+        Call New library.toPDF().toPDF(form.questionPreview, 0.5, 0.5, 0.5, 0.5, 8.5, 11, "", "", fileName)
+        form.saveOneOnly.Enabled = True
+    End Sub
+
+    Private Function pagesOf(ByVal fileName As String) As String()
+        Return pdfText(fileName).TrimEnd(vbFormFeed).Split(vbFormFeed)
+    End Function
+
+    <Fact>
+    Public Sub J8_save_only_writes_the_form_shown_then_its_key()
+        Dim form = threeForms()
+        form.pageNum.Value = 2
+        Dim file = IO.Path.Combine(IO.Path.GetTempPath(), "ws.pdf")
+        saveForm(form, form.pageNum.Value - 1, file)
+        holdsForm(pagesOf(file), 1)
+    End Sub
+
+    <Fact>
+    Public Sub J9_save_all_writes_each_form_to_its_numbered_file()
+        Dim form = threeForms()
+        Dim name = IO.Path.Combine(IO.Path.GetTempPath(), "all")
+        For page = form.pageNum.Maximum To 1 Step -1
+            saveForm(form, page - 1, name & " " & page & ".pdf")
+        Next
+        For page = 1 To 3
+            holdsForm(pagesOf(name & " " & page & ".pdf"), page - 1)
+        Next
+    End Sub
+
+    <Fact>
+    Public Sub J10_print_sends_the_form_shown_and_its_key_to_the_printer()
+        Dim form = threeForms()
+        Dim folder = IO.Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.UserProfile), "PDF")
+        Dim before = If(IO.Directory.Exists(folder), IO.Directory.GetFiles(folder), New String() {})
+        ' As printFile_Click does once its dialog has named the printer.
+        form.questionPreview.Clear()
+        form.answerPreview.Clear()
+        pmCreateForm.createWorksheet(form.pageNum.Value - 1)
+        form.questionPreview.AppendText(form.answerPreview.Text)
+        Dim page As New PrintDocument
+        page.PrinterSettings.PrinterName = "PDF"
+        page.DefaultPageSettings.Margins = New Margins(50, 50, 50, 50)
+        Dim printRTB As New library.printRTB
+        printRTB.Font = form.questionPreview.Font
+        printRTB.Rtf = form.questionPreview.Rtf
+        printRTB.PrintRichTextContents(page)
+        Dim printed As String = Nothing
+        For wait = 1 To 60
+            Threading.Thread.Sleep(500)
+            If IO.Directory.Exists(folder) Then printed = IO.Directory.GetFiles(folder).Except(before).FirstOrDefault()
+            If printed IsNot Nothing AndAlso pdfText(printed).Contains(" 1. ") Then Exit For
+        Next
+        Assert.NotNull(printed)
+        holdsForm(pagesOf(printed), 0)
+    End Sub
+
+    <Fact>
+    Public Sub pages_break_where_a_line_no_longer_fits_or_at_a_form_feed()
+        Dim box As New RichTextBox
+        box.Font = New Font("Courier New", 12)
+        For n = 1 To 59
+            box.AppendText("a" & vbLf)
+        Next
+        box.AppendText(vbLf)
+        box.Select(box.TextLength - 1, 1)
+        box.SelectionFont = New Font(box.Font.FontFamily, 30)
+        box.Select(box.TextLength, 0)
+        box.SelectionFont = box.Font
+        box.AppendText("b" & vbLf & "big" & vbLf & "c" & vbFormFeed & "d")
+        box.Select(box.Text.IndexOf("big"), 4)
+        box.SelectionFont = New Font(box.Font.FontFamily, 709)
+        Dim pages = library.toPDF.pages(box, 720)
+        ' 59 lines fill 708 points; the 30-point blank line that does not fit ends the page and
+        ' is gone, the 709-point line fits neither under "b" nor above "c", and the form feed
+        ' breaks "c" from "d".
+        Assert.Equal(New String() {String.Join("", Enumerable.Repeat("a", 59)), "b", "big", "c", "d"}, pages.Select(Function(p) String.Join("", p.Select(Function(line) line.Key))).ToArray())
+        Dim file = IO.Path.Combine(IO.Path.GetTempPath(), "pages.pdf")
+        Call New library.toPDF().toPDF(box, 0.5, 0.5, 0.5, 0.5, 8.5, 11, "", "", file)
+        Assert.Equal(5, pagesOf(file).Length)
+    End Sub
+End Class
