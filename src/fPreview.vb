@@ -807,7 +807,7 @@ Public Class fPreview
         maxConstant.Value = 5
         ' The form is narrowed again only if it was left in preview mode.
         If preview.Text = "Back" Then
-            Me.Width = 620
+            Me.Width = 620 * CurrentAutoScaleDimensions.Width / 6
             panelPreview.Visible = False
             preview.Text = "Preview" ' Sets the preview button back to original function which is to switch to the user friendly preview.
         End If
@@ -956,8 +956,9 @@ Public Class fPreview
             pageNum.Visible = True
             Label6.Visible = True
             warnings.Visible = False
-            ' The wider form reveals the preview panel. 620 is the width used outside preview.
-            Me.Width = 800
+            ' The wider form reveals the preview panel. 620 is the width used outside preview. Both
+            ' are scaled as the layout was, from the 6-pixel-wide font it was designed with.
+            Me.Width = 800 * CurrentAutoScaleDimensions.Width / 6
             printFile.Enabled = True ' Enables the printFile option.
             saveOneOnly.Enabled = True ' Enables the saveOneOnly option.
             numForms.Enabled = False ' Disables the number of forms that can be selected so the user can not change the amount after creating the typed or user friendly preview.
@@ -975,7 +976,7 @@ Public Class fPreview
             largePreview.Visible = False
             pageNum.Visible = False
             Label6.Visible = False
-            Me.Width = 620
+            Me.Width = 620 * CurrentAutoScaleDimensions.Width / 6
             printFile.Enabled = False ' Disables the printFile option.
             saveOneOnly.Enabled = False ' Disables the saveOneOnly option.
             saveAllButton.Enabled = False ' Disables the saveAll option.

@@ -13,6 +13,12 @@ Namespace My
             End Get
         End Property
 
+        'Under Mono a collection changed in place while it still holds its default is saved empty;
+        'setting it anew before each save keeps the standards that fHeader adds.
+        Private Sub keepCollection(ByVal sender As Object, ByVal e As Global.System.ComponentModel.CancelEventArgs) Handles MyBase.SettingsSaving
+            Me("comboBoxCollection") = Me("comboBoxCollection")
+        End Sub
+
         <Global.System.Configuration.UserScopedSettingAttribute(), _
          Global.System.Configuration.DefaultSettingValueAttribute("")> _
         Public Property keepText() As String

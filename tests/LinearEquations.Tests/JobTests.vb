@@ -124,6 +124,7 @@ Public Class JobTests
         header.ok.PerformClick()
         Assert.Contains("Unit 3 A.REI.3" & vbLf & vbLf & "Show your work.", form.questionPreview.Text)
         Assert.StartsWith("Date:___/___/______", form.questionPreview.Text)
+        LinearEquations.My.MySettings.Default.Reload()
         Assert.Equal("Unit 3 A.REI.3", LinearEquations.My.MySettings.Default.keepTitle)
         Assert.Contains("A.REI.3", LinearEquations.My.MySettings.Default.comboBoxCollection.Cast(Of String))
     End Sub
