@@ -81,6 +81,7 @@ Public Class JobTests
         form.preview.PerformClick()
         Assert.Equal("Back", form.preview.Text)
         Assert.True(form.panelPreview.Visible)
+        Assert.True(form.pageNum.Right <= form.ClientSize.Width And form.largePreview.Right <= form.ClientSize.Width)
         form.pageNum.Value = 3
         For k = 0 To 5
             Assert.Contains(String.Format("{0,2}. {1}", k + 1, pmMultiForm.wsQues(2)(k)), form.userViewQuestions.Text)
