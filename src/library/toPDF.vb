@@ -6,6 +6,11 @@ Namespace library
     ''' </summary>
     Public Class toPDF
 
+        ' The machine's fonts are looked up once, not for every file that Save All writes.
+        Shared Sub New()
+            iTextSharp.text.FontFactory.RegisterDirectories()
+        End Sub
+
         ''' <summary>
         ''' Writes the box's lines to fileName on pages of pageWidth by pageHeight inches, inside the
         ''' four margins in inches, in the box's font where the machine has it and a built-in Courier
@@ -17,7 +22,6 @@ Namespace library
                 Dim writer As PdfWriter = PdfWriter.GetInstance(document, stream)
                 If title <> "" Then document.AddTitle(title)
                 If author <> "" Then document.AddAuthor(author)
-                iTextSharp.text.FontFactory.RegisterDirectories()
                 Dim font As BaseFont = If(iTextSharp.text.FontFactory.IsRegistered(box.Font.Name), iTextSharp.text.FontFactory.GetFont(box.Font.Name, BaseFont.CP1252, BaseFont.EMBEDDED).BaseFont, BaseFont.CreateFont(BaseFont.COURIER, BaseFont.CP1252, False))
                 document.Open()
                 Dim first As Boolean = True
