@@ -27,7 +27,7 @@ Public Class fPreview
         ' Fractions alone may hold the unique count while integer answers are off. A new one-step
         ' question then needs integer answers turned back on, and the unique limit and count are
         ' raised by one to make room for it.
-        If oneStep.Checked = True And wholeNumbers.Checked = False And fractionCount.Value > 0 Then
+        If oneStep.Checked = True And wholeNumbers.Checked = False And fractions.Checked = True Then
             wholeNumbers.Checked = True
             uniqueCount.Maximum += 1
             uniqueCount.Value += 1
@@ -352,8 +352,8 @@ Public Class fPreview
         uniqueCount.Enabled = IIf(unique.Checked = True, True, False)
         wholeNumbers.Enabled = IIf(unique.Checked = True, True, False)
         If unique.Checked = False Then
-            wholeNumbers.Checked = False
             fractions.Checked = False
+            wholeNumbers.Checked = False
         End If
         If unique.Checked = True Then
             wholeNumbers.Checked = True
@@ -504,7 +504,7 @@ Public Class fPreview
         ' Each type allows up to 25, so the sum could reach 125. Hitting 100 steps this control
         ' back by one, which raises this handler again and recomputes the total as 99. At 99,
         ' total_TextChanged disables the unchecked question types.
-        If Val(total.Text) = 100 Then
+        If Val(total.Text) = 100 And quesType1.Value > quesType1.Minimum Then
             quesType1.Value -= 1
         End If
     End Sub
@@ -520,7 +520,7 @@ Public Class fPreview
         Else
             uniqueCount.Value = Val(total.Text) - (infinityCount.Value + noSolutionCount.Value)
         End If
-        If Val(total.Text) = 100 Then
+        If Val(total.Text) = 100 And quesType2.Value > quesType2.Minimum Then
             quesType2.Value -= 1
         End If
     End Sub
@@ -536,7 +536,7 @@ Public Class fPreview
         Else
             uniqueCount.Value = Val(total.Text) - (infinityCount.Value + noSolutionCount.Value)
         End If
-        If Val(total.Text) = 100 Then
+        If Val(total.Text) = 100 And quesType3.Value > quesType3.Minimum Then
             quesType3.Value -= 1
         End If
     End Sub
@@ -552,22 +552,22 @@ Public Class fPreview
         Else
             uniqueCount.Value = Val(total.Text) - (infinityCount.Value + noSolutionCount.Value)
         End If
-        If Val(total.Text) = 100 Then
+        If Val(total.Text) = 100 And quesType4.Value > quesType4.Minimum Then
             quesType4.Value -= 1
         End If
     End Sub
 
     Private Sub quesType5_ValueChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles quesType5.ValueChanged
-        total.Text = quesType1.Value + quesType2.Value + quesType3.Value + quesType4.Value + quesType5.Value
         ' Only level 3 questions can have no solution or infinitely many solutions, so both counts
         ' are capped by quesType5. Lowering the maximum below a current count also lowers that
-        ' count.
+        ' count, before the total drops.
         noSolutionCount.Maximum = quesType5.Value
         infinityCount.Maximum = quesType5.Value
+        total.Text = quesType1.Value + quesType2.Value + quesType3.Value + quesType4.Value + quesType5.Value
 
         ' Here the 100 cap is applied before the unique count is recomputed, unlike in the other
         ' quesType handlers.
-        If Val(total.Text) = 100 Then
+        If Val(total.Text) = 100 And quesType5.Value > quesType5.Minimum Then
             quesType5.Value -= 1
         End If
         If uniqueCount.Value > 0 And noSolutionCount.Value > 0 And infinityCount.Value = 0 Then
@@ -692,8 +692,8 @@ Public Class fPreview
         ' never together exceed it.
         wholeNumbersCount.Maximum = uniqueCount.Value
         ' One-step questions are left out of the fraction count. For example, 10 unique with 4
-        ' one-step questions allows at most 6 fraction answers.
-        fractionCount.Maximum = uniqueCount.Value - quesType1.Value
+        ' one-step questions allows at most 6 fraction answers, and never fewer than none.
+        fractionCount.Maximum = IIf(uniqueCount.Value > quesType1.Value, uniqueCount.Value - quesType1.Value, 0)
         If wholeNumbers.Checked = True And fractions.Checked = False Then
             wholeNumbersCount.Value = uniqueCount.Value
         ElseIf wholeNumbers.Checked = False And fractions.Checked = True Then

@@ -40,7 +40,7 @@ Module pmSaveFile
                             wsName = tempName & " " & pageSave & ".pdf"
                         End If
                         pdfClass.toPDF(.questionPreview, 0.5, 0.5, 0.5, 0.5, 8.5, 11, "", "", wsName)
-                        .saveAllButton.Enabled = IIf(.numForms.SelectedIndex > 1, True, False)
+                        .saveAllButton.Enabled = IIf(.numForms.SelectedIndex > 0, True, False)
                         .saveOneOnly.Enabled = True
                     Next
                 End If
