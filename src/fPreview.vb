@@ -503,7 +503,8 @@ Public Class fPreview
         End If
         ' Each type allows up to 25, so the sum could reach 125. Hitting 100 steps this control
         ' back by one, which raises this handler again and recomputes the total as 99. At 99,
-        ' total_TextChanged disables the unchecked question types.
+        ' total_TextChanged disables the unchecked question types. A count already at its minimum,
+        ' as when its type has just been unchecked, is left where it is.
         If Val(total.Text) = 100 And quesType1.Value > quesType1.Minimum Then
             quesType1.Value -= 1
         End If

@@ -2,19 +2,19 @@ Imports System.Drawing.Printing
 Imports LinearEquations
 
 ''' <summary>
-''' Save Only, Save All and Print, each as far as a test goes without its dialog, and the paging
-''' that they share.
+''' Save Only and Save All through their save dialog, Print as far as a test goes without its
+''' dialog, and the paging that they share.
 ''' </summary>
 Public Class OutputTests
 
     ''' <summary>
-    ''' Generates three forms of 20 multiple-choice questions, two pages each.
+    ''' Generates count forms of 20 multiple-choice questions, two pages each.
     ''' </summary>
-    Private Function threeForms() As fPreview
+    Private Function forms(ByVal count As Integer) As fPreview
         Dim form = start()
         form.level2.Checked = True
         form.quesType4.Value = 20
-        form.numForms.SelectedIndex = 2
+        form.numForms.SelectedIndex = count - 1
         form.generateForms.PerformClick()
         form.preview.PerformClick()
         Return form
@@ -32,16 +32,22 @@ Public Class OutputTests
     End Sub
 
     ''' <summary>
-    ''' Builds the form as pmSaveFile.save does for each file once its dialog has given the name.
+    ''' Answers the next save dialog with the file name, as a user types it and presses Save.
     ''' </summary>
-    Private Sub saveForm(ByVal form As fPreview, ByVal number As Integer, ByVal fileName As String)
-        form.saveOneOnly.Enabled = False
-        form.questionPreview.Clear()
-        form.answerPreview.Clear()
-        pmCreateForm.createWorksheet(number)
-        form.questionPreview.AppendText(form.answerPreview.Text)
-        Call New library.toPDF().toPDF(form.questionPreview, 0.5, 0.5, 0.5, 0.5, 8.5, 11, "", "", fileName)
-        form.saveOneOnly.Enabled = True
+    Private Sub saveAs(ByVal fileName As String)
+        IO.File.Delete(fileName & ".pdf")
+        Dim answer As New Timer With {.Interval = 200}
+        AddHandler answer.Tick, Sub()
+                                    For Each dialog As Form In Application.OpenForms
+                                        If dialog.Text = "Save As" Then
+                                            answer.Stop()
+                                            dialog.Controls.OfType(Of ComboBox).First(Function(box) box.DropDownStyle = ComboBoxStyle.DropDown).Text = fileName
+                                            dialog.Controls.OfType(Of Button).First(Function(button) button.Text = "Save").PerformClick()
+                                            Exit For
+                                        End If
+                                    Next
+                                End Sub
+        answer.Start()
     End Sub
 
     Private Function pagesOf(ByVal fileName As String) As String()
@@ -50,28 +56,32 @@ Public Class OutputTests
 
     <Fact>
     Public Sub J8_save_only_writes_the_form_shown_then_its_key()
-        Dim form = threeForms()
+        Dim form = forms(3)
         form.pageNum.Value = 2
-        Dim file = IO.Path.Combine(IO.Path.GetTempPath(), "ws.pdf")
-        saveForm(form, form.pageNum.Value - 1, file)
-        holdsForm(pagesOf(file), 1)
+        Dim name = IO.Path.Combine(IO.Path.GetTempPath(), "ws")
+        saveAs(name)
+        form.saveOneOnly.PerformClick()
+        holdsForm(pagesOf(name & ".pdf"), 1)
     End Sub
 
     <Fact>
     Public Sub J9_save_all_writes_each_form_to_its_numbered_file()
-        Dim form = threeForms()
+        Dim form = forms(2)
+        ' Save Only leaves Save All on while there is more than one form.
+        saveAs(IO.Path.Combine(IO.Path.GetTempPath(), "one"))
+        form.saveOneOnly.PerformClick()
+        Assert.True(form.saveAllButton.Enabled)
         Dim name = IO.Path.Combine(IO.Path.GetTempPath(), "all")
-        For page = form.pageNum.Maximum To 1 Step -1
-            saveForm(form, page - 1, name & " " & page & ".pdf")
-        Next
-        For page = 1 To 3
+        saveAs(name)
+        form.saveAllButton.PerformClick()
+        For page = 1 To 2
             holdsForm(pagesOf(name & " " & page & ".pdf"), page - 1)
         Next
     End Sub
 
     <Fact>
     Public Sub J10_print_sends_the_form_shown_and_its_key_to_the_printer()
-        Dim form = threeForms()
+        Dim form = forms(3)
         Dim folder = IO.Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.UserProfile), "PDF")
         Dim before = If(IO.Directory.Exists(folder), IO.Directory.GetFiles(folder), New String() {})
         ' As printFile_Click does once its dialog has named the printer.

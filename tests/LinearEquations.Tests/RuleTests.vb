@@ -34,6 +34,69 @@ Public Class RuleTests
     End Sub
 
     ''' <summary>
+    ''' Checks that the solution counts make up the total, the answer counts the unique count, and
+    ''' that no-solution and infinity are left without questions once level 3 is off.
+    ''' </summary>
+    Private Sub inStep(ByVal form As fPreview)
+        Assert.Equal(CDec(Val(form.total.Text)), form.uniqueCount.Value + form.noSolutionCount.Value + form.infinityCount.Value)
+        Assert.Equal(form.uniqueCount.Value, form.wholeNumbersCount.Value + form.fractionCount.Value)
+        If Not form.level3.Checked Then Assert.Equal(0D, form.noSolutionCount.Value + form.infinityCount.Value)
+    End Sub
+
+    <Fact>
+    Public Sub counts_stay_in_range_and_in_step_when_a_type_is_unchecked_or_cleared()
+        ' Fraction answers chosen for x + a = b alone, which is then unchecked.
+        Dim form = start()
+        form.oneStep.Checked = True
+        form.fractions.Checked = True
+        form.oneStep.Checked = False
+        inStep(form)
+        ' Level 3 unchecked while it holds the no-solution and infinity questions.
+        form = start()
+        form.twoStep.Checked = True
+        form.level3.Checked = True
+        form.quesType5.Value = 3
+        form.noSolutionCount.Value = 1
+        form.infinityCount.Value = 1
+        form.level3.Checked = False
+        inStep(form)
+        ' x + a = b checked while fraction answers stand alone with no unique questions.
+        form = start()
+        form.level3.Checked = True
+        form.level2.Checked = True
+        form.infinityCount.Value = 1
+        form.unique.Checked = False
+        form.fractions.Checked = True
+        form.oneStep.Checked = True
+        inStep(form)
+        ' Clear, with more x + a = b questions than are left unique along the way.
+        form = start()
+        form.level3.Checked = True
+        form.oneStep.Checked = True
+        form.quesType1.Value = 5
+        form.quesType5.Value = 6
+        form.noSolutionCount.Value = 1
+        form.infinityCount.Value = 1
+        form.fractions.Checked = True
+        form.fractionCount.Value = 2
+        form.clear.PerformClick()
+        inStep(form)
+        ' A type unchecked at a total of 125 drops it to 100.
+        form = start()
+        For Each check As CheckBox In form.questionTypes.Controls
+            check.Checked = True
+        Next
+        form.quesType1.Value = 25
+        form.quesType2.Value = 25
+        form.quesType3.Value = 25
+        form.quesType4.Value = 25
+        form.quesType5.Value = 25
+        form.level2.Checked = False
+        Assert.Equal("100", form.total.Text)
+        inStep(form)
+    End Sub
+
+    ''' <summary>
     ''' The value of one side of an equation, with its variable standing for value.
     ''' </summary>
     Private Function evaluate(ByVal side As String, ByVal variable As String, ByVal value As String) As Double
