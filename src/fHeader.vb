@@ -56,8 +56,9 @@ Public Class fHeader
             overlength = IIf(Len(dummyTitle) + Len(stateStandards.Text) > 50, 50 - Len(dummyTitle) + Len(stateStandards.Text), 0)
             If overlength > 0 Then
                 ' With those numbers, Remove(34, 10) drops ten characters before the last one and
-                ' then appends a space and the standard, giving 46 characters.
-                title.Text = dummyTitle.Remove(Len(dummyTitle) - Len(stateStandards.Text) - 1, Len(stateStandards.Text)) & " " & stateStandards.Text
+                ' then appends a space and the standard, giving 46 characters. A title no longer
+                ' than the standard is dropped whole, leaving the standard alone.
+                title.Text = LTrim(dummyTitle.Remove(Math.Max(Len(dummyTitle) - Len(stateStandards.Text) - 1, 0), Math.Min(Len(stateStandards.Text), Len(dummyTitle))) & " " & stateStandards.Text)
             Else
                 title.Text = dummyTitle & " " & stateStandards.SelectedItem
             End If
@@ -84,7 +85,7 @@ Public Class fHeader
     End Sub
 
     Private Sub addStandard_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles addStandard.Click
-        If newStandard.Text = "" Then
+        If newStandard.Text = "" Or newStandard.Text = "Type here to add." Then
             MsgBox("You need to enter a standard.")
             newStandard.Focus()
         ElseIf newStandard.Text <> "" And stateStandards.Items.Contains(newStandard.Text) = False Then

@@ -501,11 +501,11 @@ Public Class fPreview
         Else
             uniqueCount.Value = Val(total.Text) - (infinityCount.Value + noSolutionCount.Value)
         End If
-        ' Each type allows up to 25, so the sum could reach 125. Hitting 100 steps this control
-        ' back by one, which raises this handler again and recomputes the total as 99. At 99,
-        ' total_TextChanged disables the unchecked question types. A count already at its minimum,
-        ' as when its type has just been unchecked, is left where it is.
-        If Val(total.Text) = 100 And quesType1.Value > quesType1.Minimum Then
+        ' Each type allows up to 25, so the sum could reach 125. Reaching 100 or more, as a typed
+        ' count can, steps this control back by one, which raises this handler again until the
+        ' total is 99. At 99, total_TextChanged disables the unchecked question types. A count
+        ' already at its minimum, as when its type has just been unchecked, is left where it is.
+        If Val(total.Text) >= 100 And quesType1.Value > quesType1.Minimum Then
             quesType1.Value -= 1
         End If
     End Sub
@@ -521,7 +521,7 @@ Public Class fPreview
         Else
             uniqueCount.Value = Val(total.Text) - (infinityCount.Value + noSolutionCount.Value)
         End If
-        If Val(total.Text) = 100 And quesType2.Value > quesType2.Minimum Then
+        If Val(total.Text) >= 100 And quesType2.Value > quesType2.Minimum Then
             quesType2.Value -= 1
         End If
     End Sub
@@ -537,7 +537,7 @@ Public Class fPreview
         Else
             uniqueCount.Value = Val(total.Text) - (infinityCount.Value + noSolutionCount.Value)
         End If
-        If Val(total.Text) = 100 And quesType3.Value > quesType3.Minimum Then
+        If Val(total.Text) >= 100 And quesType3.Value > quesType3.Minimum Then
             quesType3.Value -= 1
         End If
     End Sub
@@ -553,7 +553,7 @@ Public Class fPreview
         Else
             uniqueCount.Value = Val(total.Text) - (infinityCount.Value + noSolutionCount.Value)
         End If
-        If Val(total.Text) = 100 And quesType4.Value > quesType4.Minimum Then
+        If Val(total.Text) >= 100 And quesType4.Value > quesType4.Minimum Then
             quesType4.Value -= 1
         End If
     End Sub
@@ -568,7 +568,7 @@ Public Class fPreview
 
         ' Here the 100 cap is applied before the unique count is recomputed, unlike in the other
         ' quesType handlers.
-        If Val(total.Text) = 100 And quesType5.Value > quesType5.Minimum Then
+        If Val(total.Text) >= 100 And quesType5.Value > quesType5.Minimum Then
             quesType5.Value -= 1
         End If
         If uniqueCount.Value > 0 And noSolutionCount.Value > 0 And infinityCount.Value = 0 Then
@@ -749,7 +749,7 @@ Public Class fPreview
         userViewQuestions.Clear()
         fLargePreview.largePreviewAnswers.Clear()
         fLargePreview.largePreviewQuestions.Clear()
-        If totalQuestions > 1 Then
+        If totalQuestions > 0 Then
             createWorksheet(pageNum.Value - 1)
             createView()
         End If
@@ -810,6 +810,9 @@ Public Class fPreview
         If preview.Text = "Back" Then
             Me.Width = 620 * CurrentAutoScaleDimensions.Width / 6
             panelPreview.Visible = False
+            pageNum.Visible = False
+            Label6.Visible = False
+            warnings.Visible = True
             preview.Text = "Preview" ' Sets the preview button back to original function which is to switch to the user friendly preview.
         End If
     End Sub

@@ -136,7 +136,9 @@ Module pmCreateForm
 						End If
 					Else
 						'If all else fails, this code will run--the most complicated part
-						.questionPreview.AppendText(IIf((leftNum + 1) < 10, " ", "") & (leftNum + 1) & "." & Space(1) & wsQues(formNumber)(leftNum) & Space(36 - Len(wsQues(formNumber)(leftNum))) & (IIf((rightNum + 1) < 10, " ", "") & (rightNum + 1) & "." & Space(1) & wsQues(formNumber)(rightNum)) & IIf(.multChoice.Checked = True, vbLf & vbLf, vbLf))
+						' A level 3 question can run past 36 characters; one space still parts it from the
+						' right column.
+						.questionPreview.AppendText(IIf((leftNum + 1) < 10, " ", "") & (leftNum + 1) & "." & Space(1) & wsQues(formNumber)(leftNum) & Space(Math.Max(36 - Len(wsQues(formNumber)(leftNum)), 1)) & (IIf((rightNum + 1) < 10, " ", "") & (rightNum + 1) & "." & Space(1) & wsQues(formNumber)(rightNum)) & IIf(.multChoice.Checked = True, vbLf & vbLf, vbLf))
 						If fPreview.multChoice.Checked = True Then
 							' The left column is padded to 36 characters so the right column lines
 							' up.

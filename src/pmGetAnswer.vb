@@ -243,10 +243,11 @@ Module pmGetAnswer
                     rightAnswer = reduce(numerator, denominator)
                 End If
                 ' Accepts only when the chosen answer balances the sums, e.g. answer 3 with 2x + 1
-                ' = x + 4 gives 7 = 7. For "infinity", answerValue is never set and stays 0, so
-                ' this requires constLeft = constRight, which together with the ratio test above
+                ' = x + 4 gives 7 = 7. A fraction such as 1/3 is rounded to 10 places, so the two
+                ' sides need only agree to 6. For "infinity", answerValue is never set and stays 0,
+                ' so this requires constLeft = constRight, which together with the ratio test above
                 ' also forces equal coefficients.
-                If IIf(answerType <> "none", answerValue * coeffLeft + constLeft = answerValue * coeffRight + constRight, coeffLeft = coeffRight And Math.Round(constLeft / coeffLeft, 10) <> Math.Round(constRight / coeffRight, 10)) Then Exit Do
+                If IIf(answerType <> "none", Math.Round(answerValue * coeffLeft + constLeft - (answerValue * coeffRight + constRight), 6) = 0, coeffLeft = coeffRight And Math.Round(constLeft / coeffLeft, 10) <> Math.Round(constRight / coeffRight, 10)) Then Exit Do
             End If
         Loop
 

@@ -30,10 +30,10 @@ Module pmSaveFile
                         ' Page numbers start at 1 and form indexes at 0.
                         pmCreateForm.createWorksheet(pageSave - 1)
                         .questionPreview.AppendText(.answerPreview.Text)
-                        ' Drops the last four characters, the ".pdf" of a name picked under the
-                        ' first filter, so a page number can go before the extension. Example:
-                        ' "ws.pdf" on page 3 becomes "ws 3.pdf".
-                        tempName = LTrim(saveFile.FileName.Remove(Len(tempName) - 4, 4))
+                        ' Drops the ".pdf" of a name picked under the first filter, so a page
+                        ' number can go before the extension. Example: "ws.pdf" on page 3 becomes
+                        ' "ws 3.pdf". A name typed under another filter has no ".pdf" to drop.
+                        tempName = LTrim(If(tempName.EndsWith(".pdf"), saveFile.FileName.Remove(Len(tempName) - 4, 4), tempName))
                         If saveType = 1 Then
                             wsName = tempName & ".pdf"
                         Else

@@ -91,6 +91,11 @@ Public Class JobTests
         ' Generating again from form 3 shows the new form 1 alone.
         form.generateForms.PerformClick()
         Assert.Single(form.questionPreview.Text.Split(vbLf), Function(line) line.StartsWith(" 1. "))
+        ' A single question is shown on each form too.
+        form.quesType2.Value = 1
+        form.generateForms.PerformClick()
+        form.pageNum.Value = 2
+        Assert.Contains(" 1. " & pmMultiForm.wsQues(1)(0), form.userViewQuestions.Text)
     End Sub
 
     <Fact>
@@ -127,6 +132,13 @@ Public Class JobTests
         LinearEquations.My.MySettings.Default.Reload()
         Assert.Equal("Unit 3 A.REI.3", LinearEquations.My.MySettings.Default.keepTitle)
         Assert.Contains("A.REI.3", LinearEquations.My.MySettings.Default.comboBoxCollection.Cast(Of String))
+        ' A standard longer than the title takes its place.
+        form.createHeader.PerformClick()
+        header.title.Text = "Linear equations, unit 3."
+        header.newStandard.Text = "Equations and inequalities A.1"
+        header.addStandard.PerformClick()
+        header.stateStandards.SelectedItem = "Equations and inequalities A.1"
+        Assert.Equal("Equations and inequalities A.1", header.title.Text)
     End Sub
 
     <Fact>

@@ -26,6 +26,11 @@ Public Class RuleTests
         Assert.Equal("99", form.total.Text)
         Assert.Contains("maximum number of questions is 99", form.warnings.Text)
         Assert.False(form.level2.Enabled)
+        ' A count typed past the cap in one step is stepped back to 99 as well.
+        form.quesType5.Value = 20
+        form.level2.Checked = True
+        form.quesType4.Value = 25
+        Assert.Equal("99", form.total.Text)
         Assert.Equal(99D, form.uniqueCount.Value + form.noSolutionCount.Value + form.infinityCount.Value)
         For Each check As CheckBox In form.questionTypes.Controls
             check.Checked = False
@@ -81,7 +86,7 @@ Public Class RuleTests
         form.fractionCount.Value = 2
         form.clear.PerformClick()
         inStep(form)
-        ' A type unchecked at a total of 125 drops it to 100.
+        ' Every count set to 25, which the cap holds at 99, then a type unchecked.
         form = start()
         For Each check As CheckBox In form.questionTypes.Controls
             check.Checked = True
@@ -92,7 +97,6 @@ Public Class RuleTests
         form.quesType4.Value = 25
         form.quesType5.Value = 25
         form.level2.Checked = False
-        Assert.Equal("100", form.total.Text)
         inStep(form)
     End Sub
 
@@ -124,6 +128,7 @@ Public Class RuleTests
         form.infinityCount.Value = 2
         form.fractions.Checked = True
         form.fractionCount.Value = 8
+        form.maxAnswer.Value = 20
         form.generateForms.PerformClick()
         Dim kinds As New HashSet(Of String)
         For c = 0 To pmQuesType.totalQuestions - 1
@@ -143,10 +148,12 @@ Public Class RuleTests
                 Assert.StartsWith(v & " = ", answer)
                 Dim value = answer.Substring(v.Length + 3)
                 kinds.Add(If(value.Contains("/"), "fraction", "integer"))
+                ' A fraction such as 1/3 has no exact decimal.
+                If value.Contains("/") AndAlso 1000000 Mod CInt(value.Split("/"c)(1)) <> 0 Then kinds.Add("repeating")
                 Assert.Equal(0, f(value), 9)
             End If
         Next
-        Assert.Equal(4, kinds.Count)
+        Assert.Equal(5, kinds.Count)
     End Sub
 
     <Fact>
@@ -190,6 +197,12 @@ Public Class RuleTests
         LinearEquations.My.MyProject.Forms.fHeader.title.Text = "Quiz"
         form.generateForms.PerformClick()
         Assert.Equal("2", form.totalPagez.Text)
+        ' As if the pool had drawn a question longer than its column.
+        Dim longQuestion = "-11(-12x + 12) - 16x = -10 + 11x - 17x"
+        pmMultiForm.wsQues(0)(0) = longQuestion
+        form.questionPreview.Clear()
+        pmCreateForm.createWorksheet(0)
+        Assert.Contains(" 1. " & longQuestion & " ", form.questionPreview.Text)
     End Sub
 
     <Fact>
