@@ -127,7 +127,7 @@ Public Class RuleTests
         form.noSolutionCount.Value = 2
         form.infinityCount.Value = 2
         form.fractions.Checked = True
-        form.fractionCount.Value = 8
+        form.fractionCount.Value = 16
         form.maxAnswer.Value = 20
         form.generateForms.PerformClick()
         Dim kinds As New HashSet(Of String)
