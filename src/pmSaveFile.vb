@@ -33,7 +33,7 @@ Module pmSaveFile
                         ' Drops the ".pdf" of a name picked under the first filter, so a page
                         ' number can go before the extension. Example: "ws.pdf" on page 3 becomes
                         ' "ws 3.pdf". A name typed under another filter has no ".pdf" to drop.
-                        tempName = LTrim(If(tempName.EndsWith(".pdf"), saveFile.FileName.Remove(Len(tempName) - 4, 4), tempName))
+                        tempName = LTrim(If(tempName.EndsWith(".pdf", StringComparison.OrdinalIgnoreCase), saveFile.FileName.Remove(Len(tempName) - 4, 4), tempName))
                         If saveType = 1 Then
                             wsName = tempName & ".pdf"
                         Else
