@@ -6,7 +6,7 @@ Imports LinearEquations
 Public Class JobTests
 
     <Fact>
-    Public Sub J1_start_opens_the_main_window_with_the_saved_options()
+    Public Sub start_opens_the_main_window_with_the_saved_options()
         start().Dispose()
         LinearEquations.My.MySettings.Default.keepCoeffValue = 9
         LinearEquations.My.MySettings.Default.keepParenthesis = CheckState.Checked
@@ -20,7 +20,7 @@ Public Class JobTests
     End Sub
 
     <Fact>
-    Public Sub J2_question_counts_keep_the_total_and_the_solution_counts_in_step()
+    Public Sub question_counts_keep_the_total_and_the_solution_counts_in_step()
         Dim form = start()
         form.oneStep.Checked = True
         form.level3.Checked = True
@@ -33,7 +33,7 @@ Public Class JobTests
     End Sub
 
     <Fact>
-    Public Sub J3_generate_shows_form_1_in_two_columns_with_its_key()
+    Public Sub generate_shows_form_1_in_two_columns_with_its_key()
         Dim form = start()
         form.oneStep.Checked = True
         form.level3.Checked = True
@@ -52,7 +52,7 @@ Public Class JobTests
     End Sub
 
     <Fact>
-    Public Sub J4_free_response_with_separator_and_another_variable()
+    Public Sub free_response_with_separator_and_another_variable()
         Dim form = start()
         form.openEnded.Checked = True
         form.separator.Checked = True
@@ -70,7 +70,7 @@ Public Class JobTests
     End Sub
 
     <Fact>
-    Public Sub J5_several_forms_each_shown_with_its_own_key()
+    Public Sub several_forms_each_shown_with_its_own_key()
         Dim form = start()
         form.twoStep.Checked = True
         form.quesType2.Value = 6
@@ -99,7 +99,7 @@ Public Class JobTests
     End Sub
 
     <Fact>
-    Public Sub J6_large_preview_shows_the_form_and_its_key()
+    Public Sub large_preview_shows_the_form_and_its_key()
         Dim form = start()
         form.level1.Checked = True
         form.generateForms.PerformClick()
@@ -111,7 +111,7 @@ Public Class JobTests
     End Sub
 
     <Fact>
-    Public Sub J7_header_entries_go_on_the_form_and_are_saved()
+    Public Sub header_entries_go_on_the_form_and_are_saved()
         Dim form = start()
         form.level2.Checked = True
         form.generateForms.PerformClick()
@@ -142,7 +142,7 @@ Public Class JobTests
     End Sub
 
     <Fact>
-    Public Sub J11_clear_empties_the_previews_and_resets_the_choices()
+    Public Sub clear_empties_the_previews_and_resets_the_choices()
         Dim form = start()
         form.level1.Checked = True
         form.maxAnswer.Value = 12
@@ -154,7 +154,7 @@ Public Class JobTests
     End Sub
 
     <Fact>
-    Public Sub J12_options_are_kept_between_runs_and_tips_switch_off()
+    Public Sub options_are_kept_between_runs_and_tips_switch_off()
         Dim form = start()
         form.maxConstant.Value = 14
         ' A click sets the check state, which the setting is bound to.

@@ -55,7 +55,7 @@ Public Class OutputTests
     End Function
 
     <Fact>
-    Public Sub J8_save_only_writes_the_form_shown_then_its_key()
+    Public Sub save_only_writes_the_form_shown_then_its_key()
         Dim form = forms(3)
         form.pageNum.Value = 2
         Dim name = IO.Path.Combine(IO.Path.GetTempPath(), "ws")
@@ -65,7 +65,7 @@ Public Class OutputTests
     End Sub
 
     <Fact>
-    Public Sub J9_save_all_writes_each_form_to_its_numbered_file()
+    Public Sub save_all_writes_each_form_to_its_numbered_file()
         Dim form = forms(2)
         ' Save Only leaves Save All on while there is more than one form.
         saveAs(IO.Path.Combine(IO.Path.GetTempPath(), "one"))
@@ -80,7 +80,7 @@ Public Class OutputTests
     End Sub
 
     <Fact>
-    Public Sub J10_print_sends_the_form_shown_and_its_key_to_the_printer()
+    Public Sub print_sends_the_form_shown_and_its_key_to_the_printer()
         Dim form = forms(3)
         Dim folder = IO.Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.UserProfile), "PDF")
         Dim before = If(IO.Directory.Exists(folder), IO.Directory.GetFiles(folder), New String() {})
