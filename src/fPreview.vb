@@ -763,7 +763,7 @@ Public Class fPreview
     ''' Changing the number of forms makes the generated worksheets out of date. The output buttons
     ''' stay off until Generate is run again.
     ''' </summary>
-    Private Sub numForms_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles numForms.TextChanged
+    Private Sub numForms_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles numForms.TextChanged
         printFile.Enabled = False ' Disables the print, saveOnly, saveAll, and preview buttons when the number of forms are changed.
         saveOneOnly.Enabled = False
         saveAllButton.Enabled = False

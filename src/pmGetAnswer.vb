@@ -4,7 +4,7 @@ Module pmGetAnswer
     ''' and, for fractions, numerator and denominator. getAnswer reads them, so a question must be
     ''' created before its choices.
     ''' </summary>
-    Public questionIndex() As Integer, rightAnswer As Object, numerator As Integer, denominator As Integer
+    Public termIndex() As Integer, rightAnswer As Object, numerator As Integer, denominator As Integer
     Private totalTries As Integer
 
     ''' <summary>
@@ -28,7 +28,7 @@ Module pmGetAnswer
                     Do
                         ' Random.Next excludes its upper bound, hence the +1. Redrawing keeps a
                         ' distractor from matching the right answer.
-                        wrongAnswer = randum.Next(IIf(fPreview.positiveAnswers.Checked, 0, -fPreview.maxAnswer.Value), fPreview.maxAnswer.Value + 1)
+                        wrongAnswer = random.Next(IIf(fPreview.positiveAnswers.Checked, 0, -fPreview.maxAnswer.Value), fPreview.maxAnswer.Value + 1)
                     Loop While wrongAnswer = rightAnswer
                     Return variable(counter) & " = " & wrongAnswer
 
@@ -39,9 +39,9 @@ Module pmGetAnswer
                     ' fraction compares equal despite Double error.
                     randomNumber = Math.Round(numerator / denominator, 10)
                     Do
-                        newNumerator = randum.Next(IIf(fPreview.positiveAnswers.Checked, 0, -fPreview.maxAnswer.Value), fPreview.maxAnswer.Value + 1)
+                        newNumerator = random.Next(IIf(fPreview.positiveAnswers.Checked, 0, -fPreview.maxAnswer.Value), fPreview.maxAnswer.Value + 1)
                         Do
-                            newDenominator = randum.Next(IIf(fPreview.positiveAnswers.Checked, 0, -fPreview.maxAnswer.Value), fPreview.maxAnswer.Value + 1)
+                            newDenominator = random.Next(IIf(fPreview.positiveAnswers.Checked, 0, -fPreview.maxAnswer.Value), fPreview.maxAnswer.Value + 1)
                         Loop While newDenominator = 0 Or newDenominator = 1
                         ' Only non-integer candidates are kept, so the distractor reads as a
                         ' fraction like the right answer. A zero numerator is rejected here too.
@@ -57,7 +57,7 @@ Module pmGetAnswer
 
                 Case "none"
                     If answerPos = 0 Or answerPos = 1 Then
-                        wrongAnswer = randum.Next(IIf(fPreview.positiveAnswers.Checked, 0, -fPreview.maxAnswer.Value), fPreview.maxAnswer.Value + 1)
+                        wrongAnswer = random.Next(IIf(fPreview.positiveAnswers.Checked, 0, -fPreview.maxAnswer.Value), fPreview.maxAnswer.Value + 1)
                         Return variable(counter) & " = " & wrongAnswer
                     End If
                     If answerPos = 2 Then Return "No solution"
@@ -65,7 +65,7 @@ Module pmGetAnswer
 
                 Case "infinity"
                     If answerPos = 0 Or answerPos = 1 Then
-                        wrongAnswer = randum.Next(IIf(fPreview.positiveAnswers.Checked, 0, -fPreview.maxAnswer.Value), fPreview.maxAnswer.Value + 1)
+                        wrongAnswer = random.Next(IIf(fPreview.positiveAnswers.Checked, 0, -fPreview.maxAnswer.Value), fPreview.maxAnswer.Value + 1)
                         Return variable(counter) & " = " & wrongAnswer
                     End If
                     If answerPos = 2 Then Return "No solution"
@@ -106,8 +106,8 @@ Module pmGetAnswer
             Case 3
                 ' The left side gets 3 or 4 terms, with at least one variable term and one
                 ' constant term.
-                maxLeftTerms = randum.Next(3, 5)
-                varTermsLeft = randum.Next(1, maxLeftTerms)
+                maxLeftTerms = random.Next(3, 5)
+                varTermsLeft = random.Next(1, maxLeftTerms)
                 constTermsLeft = maxLeftTerms - varTermsLeft
                 maxRightTerms = 1
                 varTermsRight = 0
@@ -124,16 +124,16 @@ Module pmGetAnswer
             Case 5
                 ' The left side gets 2 or 3 terms; the right side gets 3, or 2 or 3 when the left
                 ' has 3.
-                maxLeftTerms = randum.Next(2, 4)
-                maxRightTerms = randum.Next(IIf(maxLeftTerms = 3, 2, 3), 4)
+                maxLeftTerms = random.Next(2, 4)
+                maxRightTerms = random.Next(IIf(maxLeftTerms = 3, 2, 3), 4)
                 If fPreview.parenthesis.Checked Then
-                    bracketLeft = randum.Next(0, 2)
-                    bracketRight = randum.Next(0, 2)
+                    bracketLeft = random.Next(0, 2)
+                    bracketRight = random.Next(0, 2)
                     ' When neither side is bracketed, a 3-and-3 split loses one term on a random
                     ' side.
                     If bracketLeft = 0 And bracketRight = 0 Then
                         If maxLeftTerms > 2 And maxRightTerms > 2 Then
-                            randomSign = randum.Next(0, 2)
+                            randomSign = random.Next(0, 2)
                             If randomSign = 0 Then
                                 maxLeftTerms = maxLeftTerms - 1
                             Else
@@ -142,9 +142,9 @@ Module pmGetAnswer
                         End If
                     End If
                 End If
-                varTermsLeft = randum.Next(1, maxLeftTerms)
+                varTermsLeft = random.Next(1, maxLeftTerms)
                 constTermsLeft = maxLeftTerms - varTermsLeft
-                varTermsRight = randum.Next(1, maxRightTerms)
+                varTermsRight = random.Next(1, maxRightTerms)
                 constTermsRight = maxRightTerms - varTermsRight
         End Select
         Dim leftTerms As New ArrayList, rightTerms As New ArrayList, orderedTerms As New ArrayList
@@ -156,7 +156,7 @@ Module pmGetAnswer
             If questionType < 5 Or (fPreview.parenthesis.Checked = False) Then bracketLeft = 3 : bracketRight = 3
             If fPreview.parenthesis.Checked Then
                 If maxLeftTerms >= 2 And varTermsLeft >= 1 And constTermsLeft >= 1 Then
-                    If questionType < 5 Then bracketLeft = randum.Next(0, 2)
+                    If questionType < 5 Then bracketLeft = random.Next(0, 2)
                     If bracketLeft = 0 Then
                         Dim multiplier As Integer, coefficient As Integer, constant As Integer
                         Dim coeffStr As String
@@ -179,7 +179,7 @@ Module pmGetAnswer
                 End If
 
                 If maxRightTerms >= 2 And varTermsRight >= 1 And constTermsRight >= 1 Then
-                    If questionType < 5 Then bracketRight = randum.Next(0, 2)
+                    If questionType < 5 Then bracketRight = random.Next(0, 2)
                     If bracketRight = 0 Then
                         Dim multiplier As Integer, coefficient As Integer, constant As Integer
                         Dim coeffStr As String
@@ -251,27 +251,27 @@ Module pmGetAnswer
             End If
         Loop
 
-        ' Each side's terms are shuffled separately; questionIndex is resized to that side's term
+        ' Each side's terms are shuffled separately; termIndex is resized to that side's term
         ' count.
         For side = 0 To 1
             For x = 0 To IIf(side = 0, leftTerms.Count - 1, rightTerms.Count - 1)
-                ReDim Preserve questionIndex(x)
-                questionIndex(x) = x
+                ReDim Preserve termIndex(x)
+                termIndex(x) = x
             Next
 
-            For Each position As Integer In questionIndex
-                ' Rnd() is VB's own generator, separate from randum.
+            For Each position As Integer In termIndex
+                ' Rnd() is VB's own generator, separate from random.
                 randomIndex = Int(Rnd() * IIf(side = 0, leftTerms.Count, rightTerms.Count))
-                temp = questionIndex(position)
-                questionIndex(position) = questionIndex(randomIndex)
-                questionIndex(randomIndex) = temp
+                temp = termIndex(position)
+                termIndex(position) = termIndex(randomIndex)
+                termIndex(randomIndex) = temp
             Next
             orderedTerms.Clear()
             For x = 0 To IIf(side = 0, leftTerms.Count - 1, rightTerms.Count - 1)
                 If side = 0 Then
-                    orderedTerms.Add(leftTerms(questionIndex(x)))
+                    orderedTerms.Add(leftTerms(termIndex(x)))
                 Else
-                    orderedTerms.Add(rightTerms(questionIndex(x)))
+                    orderedTerms.Add(rightTerms(termIndex(x)))
                 End If
             Next
             If side = 0 Then
@@ -293,15 +293,15 @@ Module pmGetAnswer
             Case 1
                 ' With positive answers the range starts at 1, so zero is excluded; otherwise zero
                 ' is allowed.
-                Return IIf(fPreview.positiveAnswers.Checked, randum.Next(1, fPreview.maxAnswer.Value + 1), randum.Next(-fPreview.maxAnswer.Value, fPreview.maxAnswer.Value + 1))
+                Return IIf(fPreview.positiveAnswers.Checked, random.Next(1, fPreview.maxAnswer.Value + 1), random.Next(-fPreview.maxAnswer.Value, fPreview.maxAnswer.Value + 1))
             Case 2
                 ' Type 1 allows a zero constant. Other types redraw until the value is nonzero,
                 ' which needs a maxConstant of at least 1.
                 If questionType = 1 Then
-                    Return randum.Next(-fPreview.maxConstant.Value, fPreview.maxConstant.Value + 1)
+                    Return random.Next(-fPreview.maxConstant.Value, fPreview.maxConstant.Value + 1)
                 Else
                     Do
-                        sign = randum.Next(-fPreview.maxConstant.Value, fPreview.maxConstant.Value + 1)
+                        sign = random.Next(-fPreview.maxConstant.Value, fPreview.maxConstant.Value + 1)
                     Loop While sign = 0
                 End If
                 Return sign
@@ -311,11 +311,11 @@ Module pmGetAnswer
                 If questionType = 2 Then
                     Do
                         ' Coefficients are nonzero and never 1; a maxCoeff of 1 leaves only -1.
-                        sign = randum.Next(-fPreview.maxCoeff.Value, fPreview.maxCoeff.Value + 1)
+                        sign = random.Next(-fPreview.maxCoeff.Value, fPreview.maxCoeff.Value + 1)
                     Loop While sign = 0 Or sign = 1
                 ElseIf questionType <> 1 Then
                     Do
-                        sign = randum.Next(-fPreview.maxCoeff.Value, fPreview.maxCoeff.Value + 1)
+                        sign = random.Next(-fPreview.maxCoeff.Value, fPreview.maxCoeff.Value + 1)
                     Loop While sign = 0 Or sign = 1
                 End If
                 Return sign

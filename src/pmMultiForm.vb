@@ -5,7 +5,7 @@ Module pmMultiForm
     Public wsLetter()() As String
     Public wsAnswerPos()()() As String
     Public tempAnswerPos()()() As String
-    Public wsP()() As String
+    Public wsRightPos()() As String
     Private place As Integer
     Private i As Integer
     Private temp As Integer
@@ -23,7 +23,7 @@ Module pmMultiForm
     ''' [form][question] arrays, then shows form 0.
     ''' </summary>
     Sub multiForm()
-        Dim page As Integer = 0
+        Dim questionNumber As Integer = 0
         numberOfForms = Val(fPreview.numForms.SelectedItem)
 
         For whichForm = 0 To numberOfForms - 1
@@ -33,7 +33,7 @@ Module pmMultiForm
             ReDim Preserve wsAns(whichForm)
             ReDim Preserve wsLetter(whichForm)
             ReDim Preserve tempAnswerPos(whichForm)
-            ReDim Preserve wsP(whichForm)
+            ReDim Preserve wsRightPos(whichForm)
 
             'assign questionIndex
             For q = 0 To pmQuesType.question.Length - 1
@@ -52,24 +52,24 @@ Module pmMultiForm
             Next
 
             'create worksheet list
-            For page = 0 To pmQuesType.totalQuestions - 1 Step 1
-                ReDim Preserve wsAnswerPos(whichForm)(0 To page)
-                ReDim Preserve wsQues(whichForm)(0 To page)
-                ReDim Preserve wsAns(whichForm)(0 To page)
-                ReDim Preserve wsLetter(whichForm)(0 To page)
-                ReDim Preserve wsP(whichForm)(0 To page)
-                ReDim Preserve tempAnswerPos(whichForm)(0 To page)
+            For questionNumber = 0 To pmQuesType.totalQuestions - 1 Step 1
+                ReDim Preserve wsAnswerPos(whichForm)(0 To questionNumber)
+                ReDim Preserve wsQues(whichForm)(0 To questionNumber)
+                ReDim Preserve wsAns(whichForm)(0 To questionNumber)
+                ReDim Preserve wsLetter(whichForm)(0 To questionNumber)
+                ReDim Preserve wsRightPos(whichForm)(0 To questionNumber)
+                ReDim Preserve tempAnswerPos(whichForm)(0 To questionNumber)
 
                 ' With question shuffling off, every form uses pool order, which requires
                 ' totalQuestions to be no larger than the pool.
-                wsQues(whichForm)(page) = IIf(fPreview.toggleQuestions.Checked, pmQuesType.question(questionIndex(page)), pmQuesType.question(page))
-                wsAns(whichForm)(page) = IIf(fPreview.toggleQuestions.Checked, pmQuesType.answer(questionIndex(page)), pmQuesType.answer(page))
-                wsAnswerPos(whichForm)(page) = IIf(fPreview.toggleQuestions.Checked, pmQuesType.answerPos(questionIndex(page)), pmQuesType.answerPos(page))
+                wsQues(whichForm)(questionNumber) = IIf(fPreview.toggleQuestions.Checked, pmQuesType.question(questionIndex(questionNumber)), pmQuesType.question(questionNumber))
+                wsAns(whichForm)(questionNumber) = IIf(fPreview.toggleQuestions.Checked, pmQuesType.answer(questionIndex(questionNumber)), pmQuesType.answer(questionNumber))
+                wsAnswerPos(whichForm)(questionNumber) = IIf(fPreview.toggleQuestions.Checked, pmQuesType.answerPos(questionIndex(questionNumber)), pmQuesType.answerPos(questionNumber))
                 ' tempAnswerPos keeps the unshuffled choices so the shuffle below can read them
                 ' while wsAnswerPos is rewritten.
-                tempAnswerPos(whichForm)(page) = IIf(fPreview.toggleQuestions.Checked, pmQuesType.answerPos(questionIndex(page)), pmQuesType.answerPos(page))
-                wsLetter(whichForm)(page) = IIf(fPreview.toggleQuestions.Checked, pmQuesType.letter(questionIndex(page)), pmQuesType.letter(page))
-                wsP(whichForm)(page) = IIf(fPreview.toggleQuestions.Checked, pmQuesType.p(questionIndex(page)), pmQuesType.p(page))
+                tempAnswerPos(whichForm)(questionNumber) = IIf(fPreview.toggleQuestions.Checked, pmQuesType.answerPos(questionIndex(questionNumber)), pmQuesType.answerPos(questionNumber))
+                wsLetter(whichForm)(questionNumber) = IIf(fPreview.toggleQuestions.Checked, pmQuesType.letter(questionIndex(questionNumber)), pmQuesType.letter(questionNumber))
+                wsRightPos(whichForm)(questionNumber) = IIf(fPreview.toggleQuestions.Checked, pmQuesType.rightPos(questionIndex(questionNumber)), pmQuesType.rightPos(questionNumber))
 
                 'only shuffle answers if enabled and there is more than one form
                 If fPreview.toggleAnswers.Checked And Val(fPreview.numForms.Text) > 1 Then
@@ -91,13 +91,13 @@ Module pmMultiForm
                         ' ReDim Preserve allocates a new array, so wsAnswerPos stops sharing the
                         ' pool's array before it is written, and pmQuesType.answerPos and
                         ' tempAnswerPos keep the original order for the other forms.
-                        ReDim Preserve wsAnswerPos(whichForm)(page)(0 To n)
-                        wsAnswerPos(whichForm)(page)(n) = tempAnswerPos(whichForm)(page)(answerIndex(n))
-                        ' The correct choice was at position p; when answerIndex(n) equals p, it
-                        ' has moved to n. Example: p = 2 and answerIndex = {3, 2, 0, 1} gives the
-                        ' letter for position 1.
-                        If answerIndex(n) = wsP(whichForm)(page) Then
-                            wsLetter(whichForm)(page) = pmGetLetter.getLetter(n)
+                        ReDim Preserve wsAnswerPos(whichForm)(questionNumber)(0 To n)
+                        wsAnswerPos(whichForm)(questionNumber)(n) = tempAnswerPos(whichForm)(questionNumber)(answerIndex(n))
+                        ' The correct choice was at position rightPos; when answerIndex(n) equals
+                        ' it, it has moved to n. Example: rightPos = 2 and answerIndex = {3, 2, 0, 1}
+                        ' gives the letter for position 1.
+                        If answerIndex(n) = wsRightPos(whichForm)(questionNumber) Then
+                            wsLetter(whichForm)(questionNumber) = pmGetLetter.getLetter(n)
                         End If
                     Next
                 End If

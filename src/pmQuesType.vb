@@ -1,11 +1,11 @@
 Module pmQuesType
-    Public randum As New System.Random((System.DateTime.Now.Millisecond))
+    Public random As New System.Random(System.DateTime.Now.Millisecond)
     Public question() As String
     Public answer() As String
     Public answerPos()() As String
     Public letter() As String
     Public variable() As String
-    Public p() As Integer
+    Public rightPos() As Integer
     Public totalQuestions As Integer
     Public otherType As Integer
     Public cbQuestype As New Collection
@@ -84,31 +84,31 @@ Module pmQuesType
                 ReDim Preserve answer(counter)
                 ReDim Preserve answerPos(counter)
                 ReDim Preserve letter(counter)
-                ReDim Preserve p(counter)
+                ReDim Preserve rightPos(counter)
                 ReDim Preserve variable(counter)
                 Dim answersList As New ArrayList
 
-                'create p which is the multiple choice answer
+                'create rightPos which is the multiple choice answer
                 If cbQuestype(i) < 5 Or cbQuestype(i) = 5 And fPreview.answerTypes.Checked = False Then
-                    p(counter) = Int(Rnd() * 4)
+                    rightPos(counter) = Int(Rnd() * 4)
                 ElseIf cbQuestype(i) = 5 And fPreview.answerTypes.Checked = True Then
                     otherType = Int(Rnd() * 2)
                     ' When the other answer types are mixed in, half the type 5 questions put the
                     ' correct answer only in position 0 or 1.
-                    p(counter) = IIf(otherType = 0, Int(Rnd() * 4), Int(Rnd() * 2))
+                    rightPos(counter) = IIf(otherType = 0, Int(Rnd() * 4), Int(Rnd() * 2))
                 ElseIf cbQuestype(i) = 6 Then
                     ' No-solution questions always have their answer in position 2 and infinite
                     ' ones in position 3.
-                    p(counter) = 2
+                    rightPos(counter) = 2
                 ElseIf cbQuestype(i) = 7 Then
-                    p(counter) = 3
+                    rightPos(counter) = 3
                 End If
 
                 'create the letters which are appropriate for each type of answer
-                letter(counter) = pmGetLetter.getLetter(p(counter))
+                letter(counter) = pmGetLetter.getLetter(rightPos(counter))
 
                 'choose variable
-                variable(counter) = IIf(fPreview.randomVar.Checked, pmGetLetter.getVariable(randum.Next(1, 25)), fPreview.variable.Text)
+                variable(counter) = IIf(fPreview.randomVar.Checked, pmGetLetter.getVariable(random.Next(1, 25)), fPreview.variable.Text)
 
                 totalTries = 0
 
@@ -218,14 +218,14 @@ Module pmQuesType
 
                 'create other answers which are dependent on the correct answer
                 While answersList.Count < 4
-                    tempAnswer = IIf(answersList.Count = p(counter), answer(counter), pmGetAnswer.getAnswer(False, answerSubType, counter, answersList.Count))
+                    tempAnswer = IIf(answersList.Count = rightPos(counter), answer(counter), pmGetAnswer.getAnswer(False, answerSubType, counter, answersList.Count))
                     If Not answersList.Contains(tempAnswer) Then answersList.Add(tempAnswer)
                 End While
 
                 'add answers to answer position list
                 For k = 0 To 3
                     ReDim Preserve answerPos(counter)(0 To k)
-                    answerPos(counter)(k) = IIf(k <> p(counter), answersList.Item(k), answer(counter))
+                    answerPos(counter)(k) = IIf(k <> rightPos(counter), answersList.Item(k), answer(counter))
                 Next
                 questList.Add(question(counter))
                 counter = counter + 1
