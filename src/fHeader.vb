@@ -1,13 +1,7 @@
 Imports System.Windows.Forms
 
 Public Class fHeader
-    Public wsHeaderName As String
-    Public wsHeaderTitle As String
-
     Public dummyTitle As String
-
-    Public currentLine As String
-    Public currentData As String
 
     Public overlength As Integer
 
@@ -47,7 +41,7 @@ Public Class fHeader
 
     Private Sub stateStandards_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles stateStandards.SelectedIndexChanged
         If title.Text = "" Then
-            title.Text = CType(stateStandards.SelectedItem, String)
+            title.Text = stateStandards.SelectedItem
         Else
             dummyTitle = title.Text
             title.Text = ""

@@ -7,11 +7,7 @@ Imports System.Drawing.Printing
 ''' raises those controls' handlers in turn, so a single change cascades through several of them.
 ''' </summary>
 Public Class fPreview
-    Dim totalLines As Integer ' Contains the total number of lines of the questions, including headers.
-    Dim problemLines As Integer ' Contains the total number of lines of questions, excluding headers.
-    Dim counter As Integer ' Variable to deal with scrolling the richtextbox using the previous/next buttons.
     Dim lastNumber As Integer ' Contains the last number.  Used to determine even numbers for the problemsPerPage numericupdown box.
-    Private WithEvents check As CheckBox
 
     ''' <summary>
     ''' Checking a question type gives it one question and makes sure One Solution is checked.

@@ -2,13 +2,12 @@ Module pmCreateForm
 'This module creates worksheets and answer forms
 	Public questionsRemaining As Integer
 	Public totalPages As Integer
-    Public finalLine As Integer
 	''' <summary>
 	''' Lays out one form's problems in two columns over as many pages as needed, then writes its
 	''' answer key.
 	''' </summary>
 	Public Sub createWorksheet(ByVal formNumber As Integer)
-		Dim j1, j, k, l, m, n, i, sp, numCount, colCount, leftNum, rightNum, row, answerNum, [rem], page As Integer
+		Dim j1, j, k, l, m, i, sp, numCount, colCount, leftNum, rightNum, row, answerNum, [rem], page As Integer
 		Dim noTitle, noInstruct As Boolean
 		noTitle = IIf(fHeader.title.Text = "", True, False)
 		noInstruct = IIf(fHeader.instructions.Text = "", True, False)
@@ -19,7 +18,6 @@ Module pmCreateForm
 			' options.
 			sp = IIf(.multChoice.Checked = True, 6, 1) 'sp = number of blank spaces between problems
 			m = .problemsPerPage.Value 'm = the number of problems per page
-			n = IIf(.multChoice.Checked = True, 14, 30) 'n = the number of blank spaces between problems with multiple choice taken into account
 			If fHeader.DandP.Checked = True Then
 				.questionPreview.AppendText("Date:___/___/______    Period:___" & Space(9) & "Name:______________________" & vbLf & vbLf)
 			Else

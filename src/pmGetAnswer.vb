@@ -5,7 +5,6 @@ Module pmGetAnswer
     ''' created before its choices.
     ''' </summary>
     Public termIndex() As Integer, rightAnswer As Object, numerator As Integer, denominator As Integer
-    Private totalTries As Integer
 
     ''' <summary>
     ''' Builds the text of one choice. When valid is true it gives the right answer; otherwise
@@ -85,7 +84,6 @@ Module pmGetAnswer
         Dim leftCoeffs(), leftConsts(), rightCoeffs(), rightConsts() As Integer
         Dim line1 As String, line2 As String, question As String
         Dim answerValue As Decimal, randomIndex As Integer, temp As Integer
-        totalTries = 0
         Select Case questionType
             Case 1
                 maxLeftTerms = 2

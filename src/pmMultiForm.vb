@@ -6,17 +6,10 @@ Module pmMultiForm
     Public wsAnswerPos()()() As String
     Public tempAnswerPos()()() As String
     Public wsRightPos()() As String
-    Private place As Integer
-    Private i As Integer
     Private temp As Integer
     Private rand As Integer
-    Private numerator As Integer
-    Private denominator As Integer
-    Private count As Integer
     Private questionIndex() As Integer
     Private answerIndex() As Integer
-    Private tempNumber As Decimal
-    Private tempAnswer As Decimal
 
     ''' <summary>
     ''' Builds numberOfForms versions of the worksheet from the pool in pmQuesType, stored as

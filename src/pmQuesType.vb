@@ -13,20 +13,10 @@ Module pmQuesType
     Public questList As New ArrayList
     Public questRepeat As New ArrayList
     Public tempQuestList As New ArrayList
-    Private tempCount As Integer
-    Private quesType As Integer
-    Private place As Integer
-    Private lastIndex As Integer
-    Private tempPercent As Integer
     Private answerType() As String = New String() {"unique", "none", "infinity"}
     Private answerSubType As String
     Private counter As Integer
-    Private numerator As Integer
-    Private denominator As Integer
     Private totalTries As Integer
-    Private tempNumber As Decimal
-    Private tempAnswer As Decimal
-    Private tempRatio As String
 
     ''' <summary>
     ''' Builds the question pool for every checked type, then hands off to multiForm to make the
