@@ -7,17 +7,16 @@ Module pmCreateForm
 	''' answer key.
 	''' </summary>
 	Public Sub createWorksheet(ByVal formNumber As Integer)
-		Dim j1, j, k, l, m, i, sp, numCount, colCount, leftNum, rightNum, row, answerNum, [rem], page As Integer
+		Dim firstProblem, firstPageLines, k, pointsUsed, gapPoints, rowLines, numCount, colCount, leftNum, rightNum, row, answerNum, pageLines, page As Integer
 		Dim noTitle, noInstruct As Boolean
 		noTitle = IIf(fHeader.title.Text = "", True, False)
 		noInstruct = IIf(fHeader.instructions.Text = "", True, False)
 		With fPreview
 			' Line budget per page; the spacing below works in 12-point lines.
-			[rem] = IIf(.saveOneOnly.Enabled = True, 56, 60)
+			pageLines = IIf(.saveOneOnly.Enabled = True, 56, 60)
 			' With multiple choice each row takes six lines: question, blank line and four
 			' options.
-			sp = IIf(.multChoice.Checked = True, 6, 1) 'sp = number of blank spaces between problems
-			m = .problemsPerPage.Value 'm = the number of problems per page
+			rowLines = IIf(.multChoice.Checked = True, 6, 1) 'rowLines = the lines one row of problems takes
 			If fHeader.DandP.Checked = True Then
 				.questionPreview.AppendText("Date:___/___/______    Period:___" & Space(9) & "Name:______________________" & vbLf & vbLf)
 			Else
@@ -38,7 +37,7 @@ Module pmCreateForm
 					totalPages = Math.Ceiling((pmQuesType.totalQuestions + IIf(pmQuesType.totalQuestions Mod 2 = 0, 0, 1)) / .problemsPerPage.Value)
 				End If
 				' The name line, title and instructions each use two lines of the budget.
-				j = [rem] - 4
+				firstPageLines = pageLines - 4
 				If totalPages = 1 Then
 					numCount = IIf(pmQuesType.totalQuestions Mod 2 = 0, pmQuesType.totalQuestions, pmQuesType.totalQuestions + 1)
 				Else
@@ -50,7 +49,7 @@ Module pmCreateForm
 				Else
 					totalPages = Math.Ceiling((pmQuesType.totalQuestions + IIf(pmQuesType.totalQuestions Mod 2 = 0, 0, 1)) / .problemsPerPage.Value)
 				End If
-				j = [rem] - 2 'The field j accounts for when values will need to be more concise to fit the questions on the page.
+				firstPageLines = pageLines - 2 'The field firstPageLines accounts for when values will need to be more concise to fit the questions on the page.
 				If totalPages = 1 Then
 					numCount = IIf(pmQuesType.totalQuestions Mod 2 = 0, pmQuesType.totalQuestions, pmQuesType.totalQuestions + 1)
 				Else
@@ -62,7 +61,7 @@ Module pmCreateForm
 				Else
 					totalPages = Math.Ceiling((pmQuesType.totalQuestions + IIf(pmQuesType.totalQuestions Mod 2 = 0, 0, 1)) / .problemsPerPage.Value)
 				End If
-				j = [rem] - 6
+				firstPageLines = pageLines - 6
 				If totalPages = 1 Then
 					numCount = IIf(pmQuesType.totalQuestions Mod 2 = 0, pmQuesType.totalQuestions, pmQuesType.totalQuestions + 1)
 				Else
@@ -70,24 +69,24 @@ Module pmCreateForm
 				End If
 			End If
 			For page = 1 To totalPages
-				l = 0
+				pointsUsed = 0
 				'Number of questions remaining for new page
-				questionsRemaining = pmQuesType.totalQuestions - j1
+				questionsRemaining = pmQuesType.totalQuestions - firstProblem
 				If page = 1 And ((noTitle = False And noInstruct = True) Or (noInstruct = False And noTitle = True)) Then
 					colCount = numCount / 2
-					l = 12 * IIf(.saveOneOnly.Enabled = True, 4, 2)
+					pointsUsed = 12 * IIf(.saveOneOnly.Enabled = True, 4, 2)
 				ElseIf page = 1 And (noTitle = False And noInstruct = False) Then
 					colCount = numCount / 2
-					l = 12 * IIf(.saveOneOnly.Enabled = True, 6, 4)
+					pointsUsed = 12 * IIf(.saveOneOnly.Enabled = True, 6, 4)
 				Else
 					' Later pages fill fully when enough problems remain; otherwise half the rest,
 					' rounded up.
-					If questionsRemaining / m >= 1 Then
-						colCount = m / 2
-						l = 0
+					If questionsRemaining / .problemsPerPage.Value >= 1 Then
+						colCount = .problemsPerPage.Value / 2
+						pointsUsed = 0
 					Else
 						colCount = IIf(questionsRemaining Mod 2 <> 0, (questionsRemaining + 1) / 2, questionsRemaining / 2)
-						l = 0
+						pointsUsed = 0
 					End If
 				End If
 				If totalPages = 1 Then
@@ -95,36 +94,36 @@ Module pmCreateForm
 						' Spare lines are shared between the gaps and turned into points. E.g.
 						' budget 58, 20 problems, one line each: (58 - 10) / 10 * 12 = 57.6, so 57
 						' points.
-						i = Math.Truncate(((j - (pmQuesType.totalQuestions / 2 * sp)) / (pmQuesType.totalQuestions / 2)) * 12)
-						' l tracks the points used on the page, so the last gap can be sized to
-						' fill it.
-						l += (pmQuesType.totalQuestions / 2 * 12 * sp) + (i * ((pmQuesType.totalQuestions / 2) - 1))
+						gapPoints = Math.Truncate(((firstPageLines - (pmQuesType.totalQuestions / 2 * rowLines)) / (pmQuesType.totalQuestions / 2)) * 12)
+						' pointsUsed tracks the points used on the page, so the last gap can be sized
+						' to fill it.
+						pointsUsed += (pmQuesType.totalQuestions / 2 * 12 * rowLines) + (gapPoints * ((pmQuesType.totalQuestions / 2) - 1))
 					Else
-						i = Math.Truncate(((j - ((pmQuesType.totalQuestions + 1) / 2 * sp)) / ((pmQuesType.totalQuestions + 1) / 2)) * 12)
-						l += ((pmQuesType.totalQuestions + 1) / 2 * 12 * sp) + (i * (((pmQuesType.totalQuestions + 1) / 2) - 1))
+						gapPoints = Math.Truncate(((firstPageLines - ((pmQuesType.totalQuestions + 1) / 2 * rowLines)) / ((pmQuesType.totalQuestions + 1) / 2)) * 12)
+						pointsUsed += ((pmQuesType.totalQuestions + 1) / 2 * 12 * rowLines) + (gapPoints * (((pmQuesType.totalQuestions + 1) / 2) - 1))
 					End If
 				ElseIf page = 1 Then
-					i = Math.Truncate(((j - (numCount / 2 * sp)) / (numCount / 2)) * 12)
-					l += (numCount / 2 * 12 * sp) + (i * ((numCount / 2) - 1))
+					gapPoints = Math.Truncate(((firstPageLines - (numCount / 2 * rowLines)) / (numCount / 2)) * 12)
+					pointsUsed += (numCount / 2 * 12 * rowLines) + (gapPoints * ((numCount / 2) - 1))
 				Else
-					i = Math.Truncate((([rem] - (.problemsPerPage.Value / 2 * sp)) / (.problemsPerPage.Value / 2)) * 12)
+					gapPoints = Math.Truncate(((pageLines - (.problemsPerPage.Value / 2 * rowLines)) / (.problemsPerPage.Value / 2)) * 12)
 					If questionsRemaining > .problemsPerPage.Value Then
-						l += (.problemsPerPage.Value / 2 * 12 * sp) + (i * ((.problemsPerPage.Value / 2) - 1))
+						pointsUsed += (.problemsPerPage.Value / 2 * 12 * rowLines) + (gapPoints * ((.problemsPerPage.Value / 2) - 1))
 					Else
-						l += IIf(questionsRemaining Mod 2 = 0, (questionsRemaining / 2 * 12 * sp) + (i * ((questionsRemaining / 2) - 1)), (((questionsRemaining + 1) / 2 * 12 * sp) + (i * (((questionsRemaining + 1) / 2) - 1))))
+						pointsUsed += IIf(questionsRemaining Mod 2 = 0, (questionsRemaining / 2 * 12 * rowLines) + (gapPoints * ((questionsRemaining / 2) - 1)), (((questionsRemaining + 1) / 2 * 12 * rowLines) + (gapPoints * (((questionsRemaining + 1) / 2) - 1))))
 					End If
 				End If
 				' The separator line takes one 12-point line out of each gap.
-				If .separator.Checked = True Then i = i - 12
+				If .separator.Checked = True Then gapPoints = gapPoints - 12
 				'This loop displays the problems of the page in two columns, including the blank spaces left on
 				'the Page
-				For k = j1 To (j1 + colCount) - 1
+				For k = firstProblem To (firstProblem + colCount) - 1
 					' Vertical numbering runs down the left column then the right; otherwise
 					' numbers alternate across each row.
 					leftNum = IIf(.verticalNumbering.Checked = True, k, 2 * row)
 					rightNum = IIf(.verticalNumbering.Checked = True, k + colCount, 2 * row + 1)
 					' An odd count leaves the last row of the last page with only a left problem.
-					If k = (j1 + colCount) - 1 And questionsRemaining Mod 2 <> 0 And page = totalPages Then
+					If k = (firstProblem + colCount) - 1 And questionsRemaining Mod 2 <> 0 And page = totalPages Then
 						.questionPreview.AppendText(IIf((leftNum + 1) < 10, " ", "") & (leftNum + 1) & "." & Space(1) & wsQues(formNumber)(leftNum) & IIf(fPreview.multChoice.Checked = True, vbLf & vbLf, vbLf))
 						If .multChoice.Checked = True Then
 							.questionPreview.AppendText(Space(3) & "[A] " & wsAnswerPos(formNumber)(leftNum)(0) & vbLf)
@@ -146,26 +145,27 @@ Module pmCreateForm
 							.questionPreview.AppendText(Space(3) & "[D] " & wsAnswerPos(formNumber)(leftNum)(3) & Space(36 - Len(wsAnswerPos(formNumber)(leftNum)(3))) & "[D] " & wsAnswerPos(formNumber)(rightNum)(3) & vbLf)
 						End If
 					End If
-					If k < (j1 + colCount) - 1 Then
+					If k < (firstProblem + colCount) - 1 Then
 						.questionPreview.AppendText(vbLf)
 						.questionPreview.Select(.questionPreview.TextLength - 1, 1)
 						' The gap is a blank line whose font size sets its height.
-						.questionPreview.SelectionFont = New Font(.questionPreview.Font.FontFamily, i)
+						.questionPreview.SelectionFont = New Font(.questionPreview.Font.FontFamily, gapPoints)
 					ElseIf .saveOneOnly.Enabled = False Then
 						.questionPreview.AppendText(vbLf)
 						.questionPreview.Select(.questionPreview.TextLength - 1, 1)
 						' Sizes the final gap to use up the rest of the 721-point page.
-						.questionPreview.SelectionFont = New Font(.questionPreview.Font.FontFamily, 721 - l)
+						.questionPreview.SelectionFont = New Font(.questionPreview.Font.FontFamily, 721 - pointsUsed)
 					End If
 					' Text appended after a gap keeps the box's own font, not the gap's.
 					.questionPreview.Select(.questionPreview.TextLength, 0) : .questionPreview.SelectionFont = .questionPreview.Font
-					If .separator.Checked = True And k < (j1 + colCount) - 1 Then
+					If .separator.Checked = True And k < (firstProblem + colCount) - 1 Then
 						.questionPreview.AppendText("_______________________________________________________________________" & vbLf)
 					End If
 					row = row + 1
 				Next
-				' After the loop k is one past its end, so j1 moves ahead by two columns' worth.
-				j1 = colCount + k
+				' After the loop k is one past its end, so firstProblem moves ahead by two
+				' columns' worth.
+				firstProblem = colCount + k
 				If .saveOneOnly.Enabled = True Then .questionPreview.AppendText(vbFormFeed)
 				If totalPages = 1 Then .questionPreview.AppendText(IIf(.separator.Checked = True, vbLf & vbLf, vbLf))
 				If .generateForms.Enabled = False And page < totalPages Then .questionPreview.AppendText("------------------------------------------------------------------------" & vbLf)
