@@ -1,7 +1,7 @@
 Imports System.Windows.Forms
 
 Public Class fHeader
-    Public dummyTitle As String
+    Public oldTitle As String
 
     Public overlength As Integer
 
@@ -43,18 +43,18 @@ Public Class fHeader
         If title.Text = "" Then
             title.Text = stateStandards.SelectedItem
         Else
-            dummyTitle = title.Text
+            oldTitle = title.Text
             title.Text = ""
             ' Example: a 45-character title plus a 10-character standard gives 55, more than 50,
             ' so overlength is 15 (50 - 45 + 10).
-            overlength = IIf(Len(dummyTitle) + Len(stateStandards.Text) > 50, 50 - Len(dummyTitle) + Len(stateStandards.Text), 0)
+            overlength = IIf(Len(oldTitle) + Len(stateStandards.Text) > title.MaxLength, title.MaxLength - Len(oldTitle) + Len(stateStandards.Text), 0)
             If overlength > 0 Then
                 ' With those numbers, Remove(34, 10) drops ten characters before the last one and
                 ' then appends a space and the standard, giving 46 characters. A title no longer
                 ' than the standard is dropped whole, leaving the standard alone.
-                title.Text = LTrim(dummyTitle.Remove(Math.Max(Len(dummyTitle) - Len(stateStandards.Text) - 1, 0), Math.Min(Len(stateStandards.Text), Len(dummyTitle))) & " " & stateStandards.Text)
+                title.Text = LTrim(oldTitle.Remove(Math.Max(Len(oldTitle) - Len(stateStandards.Text) - 1, 0), Math.Min(Len(stateStandards.Text), Len(oldTitle))) & " " & stateStandards.Text)
             Else
-                title.Text = dummyTitle & " " & stateStandards.SelectedItem
+                title.Text = oldTitle & " " & stateStandards.SelectedItem
             End If
         End If
     End Sub
@@ -110,11 +110,11 @@ Public Class fHeader
     End Sub
 
     Private Sub instructions_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles instructions.TextChanged
-        ' MaxLength 75 keeps this at zero or above; 20 characters shows 55.
-        instructionCount.Text = 75 - Len(instructions.Text)
+        ' MaxLength keeps this at zero or above; 20 of the 75 characters shows 55.
+        instructionCount.Text = instructions.MaxLength - Len(instructions.Text)
     End Sub
 
     Private Sub title_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles title.TextChanged
-        titleCount.Text = 50 - Len(title.Text)
+        titleCount.Text = title.MaxLength - Len(title.Text)
     End Sub
 End Class

@@ -33,10 +33,10 @@ Module pmGetAnswer
 
                 Case "fractions"
                     If otherType = 1 And answerPos > 1 Then Return IIf(answerPos = 2, "No solution", "All real numbers")
-                    Dim randomNumber As Object
+                    Dim rightValue As Object
                     ' Both values are rounded to 10 places so that a candidate equal to the right
                     ' fraction compares equal despite Double error.
-                    randomNumber = Math.Round(numerator / denominator, 10)
+                    rightValue = Math.Round(numerator / denominator, 10)
                     Do
                         newNumerator = random.Next(IIf(fPreview.positiveAnswers.Checked, 0, -fPreview.maxAnswer.Value), fPreview.maxAnswer.Value + 1)
                         Do
@@ -46,7 +46,7 @@ Module pmGetAnswer
                         ' fraction like the right answer. A zero numerator is rejected here too.
                         If newNumerator Mod newDenominator <> 0 Then
                             wrongAnswer = Math.Round(newNumerator / newDenominator, 10)
-                            If wrongAnswer <> randomNumber Then Exit Do
+                            If wrongAnswer <> rightValue Then Exit Do
                         End If
                     Loop
                     ' Reduced for display in the same form as the right answer, e.g. 4 and -6 give
@@ -80,7 +80,7 @@ Module pmGetAnswer
     Function createQuestion(ByVal questionType As Integer, ByVal answerType As String, ByVal counter As Integer) As String
         Dim bracketLeft As Integer, bracketRight As Integer, maxLeftTerms As Integer, maxRightTerms As Integer
         Dim varTermsLeft As Integer, constTermsLeft As Integer, varTermsRight As Integer, constTermsRight As Integer
-        Dim coeffLeft As Integer, constLeft As Integer, coeffRight As Integer, constRight As Integer, randomSign As Integer
+        Dim coeffLeft As Integer, constLeft As Integer, coeffRight As Integer, constRight As Integer, randomSide As Integer
         Dim leftCoeffs(), leftConsts(), rightCoeffs(), rightConsts() As Integer
         Dim line1 As String, line2 As String, question As String
         Dim answerValue As Decimal, randomIndex As Integer, temp As Integer
@@ -131,8 +131,8 @@ Module pmGetAnswer
                     ' side.
                     If bracketLeft = 0 And bracketRight = 0 Then
                         If maxLeftTerms > 2 And maxRightTerms > 2 Then
-                            randomSign = random.Next(0, 2)
-                            If randomSign = 0 Then
+                            randomSide = random.Next(0, 2)
+                            If randomSide = 0 Then
                                 maxLeftTerms = maxLeftTerms - 1
                             Else
                                 maxRightTerms = maxRightTerms - 1
@@ -286,7 +286,7 @@ Module pmGetAnswer
     ''' fPreview limit.
     ''' </summary>
     Private Function getRandom(ByVal numberType As Integer, ByVal questionType As Integer) As Integer
-        Dim sign As Integer
+        Dim drawn As Integer
         Select Case numberType
             Case 1
                 ' With positive answers the range starts at 1, so zero is excluded; otherwise zero
@@ -299,24 +299,24 @@ Module pmGetAnswer
                     Return random.Next(-fPreview.maxConstant.Value, fPreview.maxConstant.Value + 1)
                 Else
                     Do
-                        sign = random.Next(-fPreview.maxConstant.Value, fPreview.maxConstant.Value + 1)
-                    Loop While sign = 0
+                        drawn = random.Next(-fPreview.maxConstant.Value, fPreview.maxConstant.Value + 1)
+                    Loop While drawn = 0
                 End If
-                Return sign
+                Return drawn
             Case 3
                 ' Type 1 coefficients are always 1, so those equations have a bare variable.
                 If questionType = 1 Then Return 1
                 If questionType = 2 Then
                     Do
                         ' Coefficients are nonzero and never 1; a maxCoeff of 1 leaves only -1.
-                        sign = random.Next(-fPreview.maxCoeff.Value, fPreview.maxCoeff.Value + 1)
-                    Loop While sign = 0 Or sign = 1
+                        drawn = random.Next(-fPreview.maxCoeff.Value, fPreview.maxCoeff.Value + 1)
+                    Loop While drawn = 0 Or drawn = 1
                 ElseIf questionType <> 1 Then
                     Do
-                        sign = random.Next(-fPreview.maxCoeff.Value, fPreview.maxCoeff.Value + 1)
-                    Loop While sign = 0 Or sign = 1
+                        drawn = random.Next(-fPreview.maxCoeff.Value, fPreview.maxCoeff.Value + 1)
+                    Loop While drawn = 0 Or drawn = 1
                 End If
-                Return sign
+                Return drawn
         End Select
     End Function
 
