@@ -1,7 +1,7 @@
 Imports LinearEquations
 
 ''' <summary>
-''' One test a job of ../shared/JOBS.md, driving the forms as a user does.
+''' One test a job the program offers, driving the forms as a user does.
 ''' </summary>
 Public Class JobTests
 
