@@ -802,15 +802,8 @@ Public Class fPreview
         maxAnswer.Value = 5
         maxCoeff.Value = 5
         maxConstant.Value = 5
-        ' The form is narrowed again only if it was left in preview mode.
-        If preview.Text = "Back" Then
-            Me.Width = 620 * CurrentAutoScaleDimensions.Width / 6
-            panelPreview.Visible = False
-            pageNum.Visible = False
-            Label6.Visible = False
-            warnings.Visible = True
-            preview.Text = "Preview" ' Sets the preview button back to original function which is to switch to the user friendly preview.
-        End If
+        ' The form is narrowed again only if it was left in preview mode, as Back narrows it.
+        If preview.Text = "Back" Then preview_Click(preview, e)
     End Sub
 
     Private Sub fPreview_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
